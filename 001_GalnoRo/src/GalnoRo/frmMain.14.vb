@@ -10,10 +10,6 @@ Partial Public Class frmMain
     ' *** Collection of generic methods
     ' *********************************************************************************************************************
 
-    <DllImport("user32.dll", EntryPoint:="DestroyIcon")> _
-    Private Shared Function DestroyIcon(ByVal handle As IntPtr) As Boolean
-    End Function
-
     Private Sub Settings_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
           Handles myTextBox_LCDUser.TextChanged, _
                   TextBox_FanName.TextChanged, _
