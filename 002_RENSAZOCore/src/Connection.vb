@@ -81,7 +81,7 @@ Public Class Connection
 
         Public Sub New(ByVal devNumber As Integer)
 
-            DeviceNumber = 1
+            DeviceNumber = devNumber
             DeviceName = ""
             DeviceVID = ""
             DevicePID = ""

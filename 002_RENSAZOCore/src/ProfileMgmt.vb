@@ -6,6 +6,7 @@ Imports System.ComponentModel
 ''' </summary>
 <Serializable()>
 Public Class ControlPoint
+    Implements IComparable
     Private vFanSpeed As Byte
     Private vTemperature As Byte
 
@@ -16,6 +17,10 @@ Public Class ControlPoint
         vFanSpeed = fanSpeed
         vTemperature = temperature
     End Sub
+
+    Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
+        Return vTemperature.CompareTo(CType(obj, ControlPoint).Temperature)
+    End Function
 
     Public Property FanSpeed() As Byte
         Get
@@ -196,7 +201,7 @@ Public Class NewProfileMgmt
             Debug.Print(vProfiles.IndexOf(value))
             For Each p As ProfileObj In vProfiles
                 If p.Name = vCurrentProfile Then
-                    p = value
+                    vProfiles(vProfiles.IndexOf(p)) = value
                     Debug.Print("List name: " & vListofNames(2))
                     vCurrentProfile = value.Name
                     Debug.Print("I ran - " & p.Name)
@@ -312,16 +317,16 @@ Public Class ProfileMgmt
     End Sub
     ''' <summary>
     ''' Orders points by rising temperature. A temperature of 0 marks an unused slot and ends
-    ''' both loops, so filled points must come first with empty slots after them. Only indexes 0
-    ''' to ControlPoints - 1 are compared.
+    ''' both loops, so filled points must come first with empty slots after them. All slots, 0 to
+    ''' ControlPoints, are compared.
     ''' </summary>
     Private Sub Sort(ByVal profileType As ProfileType)
         Dim curentFanSpeed As Byte
         Dim currentTemperature As Byte
         Dim Data() As Profile.FanControlPoint = Profiles(profileType).Data
-        For currentPoint As Byte = 0 To Profile.ControlPoints - 2 'For every point in the control
+        For currentPoint As Byte = 0 To Profile.ControlPoints - 1 'For every point in the control
             If Data(currentPoint).Temperature <> 0 Then
-                For targetPoint As Byte = currentPoint + 1 To Profile.ControlPoints - 1 'For my temp point, compare it to every other point in the array
+                For targetPoint As Byte = currentPoint + 1 To Profile.ControlPoints 'For my temp point, compare it to every other point in the array
                     If Data(targetPoint).Temperature <> 0 Then
                         If Data(currentPoint).Temperature > Data(targetPoint).Temperature Then 'As soon as it finds a value that is larger than my base point, swap the values
                             currentTemperature = Data(currentPoint).Temperature
@@ -343,7 +348,7 @@ Public Class ProfileMgmt
     End Sub
     ''' <summary>
     ''' Counts the filled points, those with a nonzero temperature, and writes the new point
-    ''' into the first slot after them. When the count has reached ControlPoints the call does
+    ''' into the first slot after them. When all ControlPoints + 1 slots are filled the call does
     ''' nothing.
     ''' </summary>
     Public Sub AddPoint(ByVal profileType As ProfileType, ByVal fanSpeed As Byte, ByVal temperature As Byte)
@@ -352,19 +357,19 @@ Public Class ProfileMgmt
             If Not p.Temperature = Nothing Then NumberOfPoints += 1
         Next
 
-        If NumberOfPoints >= Profile.ControlPoints Then Exit Sub
+        If NumberOfPoints > Profile.ControlPoints Then Exit Sub
 
         ChangePointValue(profileType, NumberOfPoints, fanSpeed, temperature)
         Debug.Print("Number: " & NumberOfPoints)
     End Sub
     ''' <summary>
     ''' The first and last filled points cannot be removed, so the curve keeps its end points.
-    ''' Later points move down one slot, and the slot at ControlPoints - 1 is set to 0 to mark
+    ''' Later points move down one slot, and the last slot, ControlPoints, is set to 0 to mark
     ''' it unused.
     ''' </summary>
     Public Sub RemovePoint(ByVal profileType As ProfileType, ByVal index As Byte)
         Dim data() As Profile.FanControlPoint = Profiles(profileType).Data
-        Dim pos1 As Byte = Profile.ControlPoints - 1 'Last position
+        Dim pos1 As Byte = Profile.ControlPoints 'Last position
         Dim num As Byte = 0
         For Each p As Profile.FanControlPoint In Profiles(profileType).Data
             If Not p.Temperature = Nothing Then num += 1
@@ -372,7 +377,7 @@ Public Class ProfileMgmt
 
         If index = 0 Or index = num - 1 Then Exit Sub
 
-        For i As Byte = index To Profile.ControlPoints - 2
+        For i As Byte = index To Profile.ControlPoints - 1
             data(i).Temperature = data(i + 1).Temperature
             data(i).FanSpeed = data(i + 1).FanSpeed
         Next
@@ -390,7 +395,7 @@ Public Class ProfileMgmt
     Public Function FindIndex(ByVal profileType As ProfileType, ByVal fanSpeed As Byte, ByVal temperature As Byte) As Byte
         Dim pos As Byte = 0
         Dim data() As Profile.FanControlPoint = Profiles(profileType).Data
-        Dim tol As Byte = 5
+        Dim tol As Integer = 5
         Dim iFlag As Boolean = False
 
         If Not temperature = Nothing And Not fanSpeed = Nothing Then
