@@ -432,6 +432,154 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    Private Sub GetSystemInfo_CPU()
+        Try
+            Dim objQuery As System.Management.ManagementObjectSearcher
+            Dim objItem As System.Management.ManagementObject
+            objQuery = New System.Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_Processor")
+            InfoBoxmain.Items.Clear()
+            For Each objItem In objQuery.Get()
+
+                InfoBoxmain.Items.Add("")
+                InfoBoxmain.Items.Add(" Win32 Processor Information... ")
+                InfoBoxmain.Items.Add("")
+                InfoBoxmain.Items.Add("")
+
+                InfoBoxmain.Items.Add("Name: " & objItem("Name"))
+                InfoBoxmain.Items.Add("Manufacturer: " & objItem("Manufacturer"))
+                InfoBoxmain.Items.Add("Description: " & objItem("Description"))
+                InfoBoxmain.Items.Add("DeviceID: " & objItem("DeviceID"))
+                InfoBoxmain.Items.Add("Architecture: " & objItem("Architecture"))
+                InfoBoxmain.Items.Add("AddressWidth: " & objItem("AddressWidth"))
+                InfoBoxmain.Items.Add("NumberOfCores: " & objItem("NumberOfCores"))
+                InfoBoxmain.Items.Add("NumberOfLogicalProcessors: " & objItem("NumberOfLogicalProcessors"))
+                InfoBoxmain.Items.Add("CurrentClockSpeed: " & objItem("CurrentClockSpeed"))
+                InfoBoxmain.Items.Add("MaxClockSpeed: " & objItem("MaxClockSpeed"))
+                InfoBoxmain.Items.Add("L2CacheSize: " & objItem("L2CacheSize"))
+                InfoBoxmain.Items.Add("L3CacheSize: " & objItem("L3CacheSize"))
+                InfoBoxmain.Items.Add("Status: " & objItem("Status"))
+            Next
+
+        Catch err As System.Management.ManagementException
+            NotifyMsg("An error occurred while querying for WMI data in " & System.Reflection.MethodBase.GetCurrentMethod().Name & vbCrLf & "Error message: " & err.Message, My.Resources.iconError)
+        End Try
+    End Sub
+
+    Private Sub GetSystemInfo_MB()
+        Try
+            Dim objQuery As System.Management.ManagementObjectSearcher
+            Dim objItem As System.Management.ManagementObject
+            objQuery = New System.Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_BaseBoard")
+            InfoBoxmain.Items.Clear()
+            For Each objItem In objQuery.Get()
+
+                InfoBoxmain.Items.Add("")
+                InfoBoxmain.Items.Add(" Win32 Motherboard Information... ")
+                InfoBoxmain.Items.Add("")
+                InfoBoxmain.Items.Add("")
+
+                InfoBoxmain.Items.Add("Caption: " & objItem("Caption"))
+                InfoBoxmain.Items.Add("Manufacturer: " & objItem("Manufacturer"))
+                InfoBoxmain.Items.Add("Product: " & objItem("Product"))
+                InfoBoxmain.Items.Add("Version: " & objItem("Version"))
+                InfoBoxmain.Items.Add("SerialNumber: " & objItem("SerialNumber"))
+                InfoBoxmain.Items.Add("HostingBoard: " & objItem("HostingBoard"))
+                InfoBoxmain.Items.Add("Status: " & objItem("Status"))
+            Next
+
+        Catch err As System.Management.ManagementException
+            NotifyMsg("An error occurred while querying for WMI data in " & System.Reflection.MethodBase.GetCurrentMethod().Name & vbCrLf & "Error message: " & err.Message, My.Resources.iconError)
+        End Try
+    End Sub
+
+    Private Sub GetSystemInfo_OS()
+        Try
+            Dim objQuery As System.Management.ManagementObjectSearcher
+            Dim objItem As System.Management.ManagementObject
+            objQuery = New System.Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_OperatingSystem")
+            InfoBoxmain.Items.Clear()
+            For Each objItem In objQuery.Get()
+
+                InfoBoxmain.Items.Add("")
+                InfoBoxmain.Items.Add(" Win32 Operating System Information... ")
+                InfoBoxmain.Items.Add("")
+                InfoBoxmain.Items.Add("")
+
+                InfoBoxmain.Items.Add("Caption: " & objItem("Caption"))
+                InfoBoxmain.Items.Add("Manufacturer: " & objItem("Manufacturer"))
+                InfoBoxmain.Items.Add("Version: " & objItem("Version"))
+                InfoBoxmain.Items.Add("BuildNumber: " & objItem("BuildNumber"))
+                InfoBoxmain.Items.Add("OSArchitecture: " & objItem("OSArchitecture"))
+                InfoBoxmain.Items.Add("CSName: " & objItem("CSName"))
+                InfoBoxmain.Items.Add("SerialNumber: " & objItem("SerialNumber"))
+                InfoBoxmain.Items.Add("LastBootUpTime: " & objItem("LastBootUpTime"))
+                InfoBoxmain.Items.Add("NumberOfProcesses: " & objItem("NumberOfProcesses"))
+                InfoBoxmain.Items.Add("TotalVisibleMemorySize: " & objItem("TotalVisibleMemorySize"))
+                InfoBoxmain.Items.Add("FreePhysicalMemory: " & objItem("FreePhysicalMemory"))
+                InfoBoxmain.Items.Add("Status: " & objItem("Status"))
+            Next
+
+        Catch err As System.Management.ManagementException
+            NotifyMsg("An error occurred while querying for WMI data in " & System.Reflection.MethodBase.GetCurrentMethod().Name & vbCrLf & "Error message: " & err.Message, My.Resources.iconError)
+        End Try
+    End Sub
+
+    Private Sub GetSystemInfo_SOUND()
+        Try
+            Dim objQuery As System.Management.ManagementObjectSearcher
+            Dim objItem As System.Management.ManagementObject
+            objQuery = New System.Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_SoundDevice")
+            InfoBoxmain.Items.Clear()
+            For Each objItem In objQuery.Get()
+
+                InfoBoxmain.Items.Add("")
+                InfoBoxmain.Items.Add(" Win32 Sound Device Information... ")
+                InfoBoxmain.Items.Add("")
+                InfoBoxmain.Items.Add("")
+
+                InfoBoxmain.Items.Add("Name: " & objItem("Name"))
+                InfoBoxmain.Items.Add("Manufacturer: " & objItem("Manufacturer"))
+                InfoBoxmain.Items.Add("Description: " & objItem("Description"))
+                InfoBoxmain.Items.Add("DeviceID: " & objItem("DeviceID"))
+                InfoBoxmain.Items.Add("PNPDeviceID: " & objItem("PNPDeviceID"))
+                InfoBoxmain.Items.Add("Status: " & objItem("Status"))
+            Next
+
+        Catch err As System.Management.ManagementException
+            NotifyMsg("An error occurred while querying for WMI data in " & System.Reflection.MethodBase.GetCurrentMethod().Name & vbCrLf & "Error message: " & err.Message, My.Resources.iconError)
+        End Try
+    End Sub
+
+    Private Sub GetSystemInfo_VGA()
+        Try
+            Dim objQuery As System.Management.ManagementObjectSearcher
+            Dim objItem As System.Management.ManagementObject
+            objQuery = New System.Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_VideoController")
+            InfoBoxmain.Items.Clear()
+            For Each objItem In objQuery.Get()
+
+                InfoBoxmain.Items.Add("")
+                InfoBoxmain.Items.Add(" Win32 Video Controller Information... ")
+                InfoBoxmain.Items.Add("")
+                InfoBoxmain.Items.Add("")
+
+                InfoBoxmain.Items.Add("Name: " & objItem("Name"))
+                InfoBoxmain.Items.Add("AdapterCompatibility: " & objItem("AdapterCompatibility"))
+                InfoBoxmain.Items.Add("DeviceID: " & objItem("DeviceID"))
+                InfoBoxmain.Items.Add("PNPDeviceID: " & objItem("PNPDeviceID"))
+                InfoBoxmain.Items.Add("InstalledDisplayDrivers: " & objItem("InstalledDisplayDrivers"))
+                InfoBoxmain.Items.Add("DriverVersion: " & objItem("DriverVersion"))
+                InfoBoxmain.Items.Add("VideoModeDescription: " & objItem("VideoModeDescription"))
+                InfoBoxmain.Items.Add("CurrentHorizontalResolution: " & objItem("CurrentHorizontalResolution"))
+                InfoBoxmain.Items.Add("CurrentVerticalResolution: " & objItem("CurrentVerticalResolution"))
+                InfoBoxmain.Items.Add("Status: " & objItem("Status"))
+            Next
+
+        Catch err As System.Management.ManagementException
+            NotifyMsg("An error occurred while querying for WMI data in " & System.Reflection.MethodBase.GetCurrentMethod().Name & vbCrLf & "Error message: " & err.Message, My.Resources.iconError)
+        End Try
+    End Sub
+
 #End Region
 
 #Region " GUI - Fan & Temperature Read-Outs & Settings Panels "
