@@ -21,10 +21,11 @@
  * from its power-on state: mode extreme, setpoint 30 C, offset 10 C, no curve, no override.
  *
  * Frames: a 32-byte write is a panel datagram, a shorter one a library command.
- *   Panel  $10 runtime: byte 6 = mode (0 extreme, 1 silent, 2 user); a reply is queued. The
- *              bootloader packet is a $10 frame too (byte 2 = $FF, byte 7 = $99).
+ *   Panel  $10 runtime: byte 6 = mode (0 extreme, 1 silent, 2 user, any other extreme); a reply
+ *              is queued. The bootloader packet is a $10 frame too (byte 2 = $FF, byte 7 = $99).
  *          $11 display line: byte 1 line, bytes 2..21 text; no reply.
- *          $12 user profile: byte 1 setpoint C, byte 5 mode, byte 6 offset C; no reply.
+ *          $12 user profile: byte 1 setpoint C, byte 5 mode, byte 6 offset C (0 counts as 1);
+ *              no reply.
  *   Library 16 RUNTIME (19 bytes, LED settings): a reply is queued.
  *           17 PROFILE (14 bytes): bytes 2..7 temperatures C, 8..13 fan speeds %; the curve
  *              replaces any override; no reply.
