@@ -112,7 +112,6 @@ Namespace Dundas.Charting.WinControl
         Public Property AxisX As New Axis
         Public Property AxisY As New Axis
         Public Property BackColor As Color
-        Public Property BorderColor As Color
 
         ' Recalculates the axes from the points: the chart is repainted.
         Public Sub ReCalc()
@@ -169,7 +168,7 @@ Namespace Dundas.Charting.WinControl
             Dim g As Graphics = e.Graphics
             g.SmoothingMode = SmoothingMode.AntiAlias
             Dim area As ChartArea = ChartAreas(0)
-            Dim plot As New RectangleF(44, 18, Math.Max(10, Width - 54), Math.Max(10, Height - 38))
+            Dim plot As New RectangleF(44, 18, Math.Max(10, Width - 74), Math.Max(10, Height - 38))
             If Pick(area.BackColor, Color.Empty) <> Color.Empty Then
                 Using b As New SolidBrush(area.BackColor) : g.FillRectangle(b, plot) : End Using
             End If
@@ -204,13 +203,19 @@ Namespace Dundas.Charting.WinControl
                 Dim s As Series = Series(i)
                 Using p As New Pen(Pick(s.Color, palette(i Mod palette.Length)), Math.Max(1, s.BorderWidth))
                     Dim line() As PointF = s.Points.Select(Function(d) map(d.XValue, d.YValues(0))).ToArray()
+                    If line.Length > 1 AndAlso s.ShadowOffset > 0 Then
+                        Using sp As New Pen(Pick(s.ShadowColor, Color.Gray), p.Width)
+                            g.DrawLines(sp, line.Select(Function(q) New PointF(q.X + s.ShadowOffset, q.Y + s.ShadowOffset)).ToArray())
+                        End Using
+                    End If
                     If line.Length > 1 Then g.DrawLines(p, line)
                     If line.Length = 1 Then g.DrawEllipse(p, line(0).X - 2, line(0).Y - 2, 4, 4)
                 End Using
             Next
             g.ResetClip()
             If Not lg.Enabled Then Return
-            Using fb As New SolidBrush(Pick(lg.FontColor, Color.White))
+            Using fb As New SolidBrush(Pick(lg.FontColor, Color.White)), bb As New SolidBrush(lg.BackColor)
+                If Pick(lg.BackColor, Color.Empty) <> Color.Empty Then g.FillRectangle(bb, plot.X, 0, plot.Width, 16)
                 For i As Integer = 0 To Series.Count - 1
                     Dim s As Series = Series(i), text As String = If(s.LegendText = "", s.Name, s.LegendText)
                     Using b As New SolidBrush(Pick(s.Color, palette(i Mod palette.Length)))
