@@ -75,7 +75,7 @@ Public Class Connection
 
         Public DeviceNumber As Integer
         Public DeviceName, DeviceVID, DevicePID As String
-        Public hUSBDev As Integer
+        Public hUSBDev As IntPtr
         Public Connected As Boolean
         Public FWUptime As UInt64
 
@@ -229,7 +229,7 @@ Public Class Connection
 
             Dim errStatus As Short
 
-            Debug.Print("Device number: " & Device.DeviceNumber & " | Handle: " & Device.hUSBDev)
+            Debug.Print("Device number: " & Device.DeviceNumber & " | Handle: " & Device.hUSBDev.ToString)
 
             errStatus = SI_Open(Device.DeviceNumber, Device.hUSBDev)
             Debug.Print("Connect2USB: Status is :" & errStatus)
