@@ -34,16 +34,16 @@ Partial Public Class Application
             Try
                 data.LoadSettings()
             Catch ex As LCSException
-                ' A settings file that fails to load is replaced by fresh XML defaults, which are
+                ' A settings file that fails to load is replaced by fresh factory defaults, which are
                 ' written back by SaveSettings below.
-                data = New SharedData(sPath, DataType.XML) 'If there was a problem with the default settings, overwrite it.
+                data = New SharedData(sPath, DataType.Factory) 'If there was a problem with the default settings, overwrite it.
             End Try
         Else
 
             ' First run only: any FanType other than "Power", including a missing resource,
             ' selects PWM control.
-            Dim sFanType As String = Windows.Application.Current.TryFindResource("FanType")
-            data = New SharedData(sPath, DataType.XML)
+            Dim sFanType As String = System.Windows.Application.Current.TryFindResource("FanType")
+            data = New SharedData(sPath, DataType.Factory)
 
             If sFanType = "Power" Then
                 data.AppSettings.IsPWMFanControl = False
@@ -83,13 +83,15 @@ Partial Public Class Application
                 data.SkinSettings.DefualtSkin = data.SkinSettings.ListofSkins(0)
                 ApplySkin()
             Else
-                MsgBox(Windows.Application.Current.TryFindResource("sNoSkinFound"), MsgBoxStyle.Critical)
+                MsgBox(System.Windows.Application.Current.TryFindResource("sNoSkinFound"), MsgBoxStyle.Critical)
                 ' Shutdown does not leave this handler, so the lines below still run.
-                Windows.Application.Current.Shutdown()
+                System.Windows.Application.Current.Shutdown()
             End If
         End If
 
         data.SaveSettings()
+        MyApplication.AppSettings = data
+        MyApplication.MyRes = MyRes
 
         Debug.Print("System Language: " & data.LanguageSettings.SystemLanguage)
         Debug.Print("Selected Language: " & data.LanguageSettings.DefaultLanguage)

@@ -78,7 +78,7 @@ Partial Public Class GraphPage
             MyApplication.hGraph.GraphCPUTemperatureIcon.Visibility = Visibility.Visible
 
             If MyApplication.AppSettings.AppSettings.IsFahrenheit Then
-                ChartData.Rows.Add(now, Measurements.FanRPM, Functions.Celsius2Fahrenheit(Measurements.WaterTemp), MyApplication.PackageData)
+                ChartData.Rows.Add(now, Measurements.FanRPM, Functions.Celsius2Fahrenheit(Measurements.WaterTemp), Functions.Celsius2Fahrenheit(MyApplication.PackageData))
             Else
                 ChartData.Rows.Add(now, Measurements.FanRPM, Measurements.WaterTemp, MyApplication.PackageData)
             End If

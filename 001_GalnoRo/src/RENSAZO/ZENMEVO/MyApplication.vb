@@ -7,21 +7,21 @@ Imports Microsoft.Win32
 Namespace RENSAZO.ZENMEVO
 Module MyApplication
     Public sPath As String
-    Public commandArgs As String()
+    Public commandArgs As String() = Environment.GetCommandLineArgs()
     Public Connected As Boolean
-    Public Conn As Core.Connection
+    Public Conn As New Core.Connection
     ''' <summary>
     ''' Indexed by device number starting at 0, with one entry per found device.
     ''' </summary>
-    Public ConnInfo() As Core.Connection.DevConStruct
+    Public ConnInfo(Conn.MaxAllowedCon) As Core.Connection.DevConStruct
     Public CoreData() As Double
     Public PackageData As Double
     Public AppSettings As Core.SharedData
     Public MyRes As ResourceDictionary
     Public RxData As Core.Connection.RxDataStruct
-    Public TxData As Core.Connection.TxDataStruct
+    Public TxData As New Core.Connection.TxDataStruct(0)
     Public Log As Core.Log
-    Public MainTimer As System.Windows.Threading.DispatcherTimer
+    Public MainTimer As New System.Windows.Threading.DispatcherTimer
     Private Enum AppicationState As Byte
         Connect
         LoadSetting
@@ -31,7 +31,7 @@ Module MyApplication
     End Enum
     Private AppState As AppicationState
     Public NextTimeNotify As DateTime
-    Public NotifyHandler As Core.NotifyMgmt
+    Public NotifyHandler As New Core.NotifyMgmt
     Public TempUnit As CelciusFahrenheit
     Public hInitialize As UI.Initialize
     Public hFrame As UI.Frame
@@ -41,7 +41,7 @@ Module MyApplication
     Public hLightControl As UI.LightControl
     Public hSettings As UI.Settings
     Public ZENMEVOTray As SystemTray
-    Public Updater As Readings
+    Public Updater As New Readings
     Public WriteProfile As Boolean 'True when writing profile
     Public NumOfConn As Integer
     Sub Run()
@@ -135,7 +135,7 @@ Module MyApplication
                     ' ticks every second, one notification is queued per second for as long as the
                     ' reading stays zero.
                     If RxData.PumpRPM = 0 Then
-                        NotifyHandler.AddNotification(New Core.NotifyObj("USB connection lost!", Core.MessageType.Critical, Core.NotifyID.USBConnectLost))
+                        NotifyHandler.AddNotification(New Core.NotifyObj("USB connection lost!", Core.MessageType.ErrorMessage, Core.NotifyID.Other))
                     End If
                     If .AppSettings.IsLiquidNotify Then
                         If AppSettings.AppSettings.IsFahrenheit Then
@@ -143,11 +143,11 @@ Module MyApplication
                             ' example, a limit of 40 and a tolerance of 2 warn from 42.1 upward,
                             ' and exactly 42 does not warn.
                             If RxData.WaterTemp > (.AppSettings.LiquidNotifyTemp + .AppSettings.LiquidNotifyTol) Then
-                                NotifyHandler.AddNotification(New Core.NotifyObj("Water temperature is above threshold.", Core.MessageType.Warning, Core.NotifyID.LiquidTempThreshold))
+                                NotifyHandler.AddNotification(New Core.NotifyObj("Water temperature is above threshold.", Core.MessageType.WarningMessage, Core.NotifyID.LiquidTemp))
                             End If
                         Else
                             If RxData.WaterTemp > (.AppSettings.LiquidNotifyTemp + .AppSettings.LiquidNotifyTol) Then
-                                NotifyHandler.AddNotification(New Core.NotifyObj("Water temperature is above threshold.", Core.MessageType.Warning, Core.NotifyID.LiquidTempThreshold))
+                                NotifyHandler.AddNotification(New Core.NotifyObj("Water temperature is above threshold.", Core.MessageType.WarningMessage, Core.NotifyID.LiquidTemp))
                             End If
                         End If
                     End If
@@ -156,7 +156,7 @@ Module MyApplication
                         ' example, a target of 1200 and a tolerance of 100 warn at 1099 and below,
                         ' and exactly 1100 does not warn.
                         If RxData.FanRPM < (.AppSettings.FanSpeedNotifySpeed - .AppSettings.FanSpeedNotifyTol) Then
-                            NotifyHandler.AddNotification(New Core.NotifyObj("Fan speed is below threshold.", Core.MessageType.Warning, Core.NotifyID.FanSpeedThreshold))
+                            NotifyHandler.AddNotification(New Core.NotifyObj("Fan speed is below threshold.", Core.MessageType.WarningMessage, Core.NotifyID.FanSpeed))
                         End If
                     End If
                     ' At most one notification window opens every 15 seconds, and the rest wait in
