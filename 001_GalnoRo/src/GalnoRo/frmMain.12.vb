@@ -412,10 +412,25 @@ Partial Public Class frmMain
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub WriteToErrorLog(ByVal index As Integer, ByVal text As String)
+        Dim d As DateTime
         Try
-
+            ' Unlike the data log, the error log is always written. Index values other than 0 and
+            ' 1 are ignored.
+            Select Case index
+                Case 0 'Create error log
+                    ' Named like the data log, yyyyMMddHHmmss, with "_error.log" after it, in the
+                    ' current working directory.
+                    d = DateTime.Now
+                    myErrorLogFile = d.ToString("yyyyMMddHHmmss", Globalization.CultureInfo.InvariantCulture) & "_error.log"
+                    My.Computer.FileSystem.WriteAllText(myErrorLogFile, "Date" & vbTab & "   Time" & vbTab & vbTab & "Error" & vbCrLf, False)
+                ' myErrorLogFile is set only by index 0, so that call must come before any append.
+                Case 1 'Append to error log
+                    My.Computer.FileSystem.WriteAllText(myErrorLogFile, DateTime.Now.ToLocalTime & vbTab & text & vbCrLf, True)
+            End Select
         Catch ex As Exception
-            NotifyMsg(("Error in " & MethodBase.GetCurrentMethod().Name & ", " & ex.Message), My.Resources.iconError)
+            ' NotifyMsg writes to this log first, so reporting a failure here through it would
+            ' call back into this method without end.
+            Debug.Print("Error in " & MethodBase.GetCurrentMethod().Name & ", " & ex.Message)
         End Try
     End Sub
 

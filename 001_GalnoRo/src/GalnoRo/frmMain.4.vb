@@ -33,6 +33,20 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    Private Sub frmMain_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+        Try
+            If e.Button = Windows.Forms.MouseButtons.Left Then
+                ' The offset from the cursor to the window's corner, less the +4 and +30 that
+                ' MouseMove adds back, so the window keeps its place under the cursor.
+                mouseOffset = New Point(-e.X - 4, -e.Y - 30)
+                isMouseDown = True
+            End If
+        Catch ex As Exception
+            NotifyMsg("Error in " & System.Reflection.MethodBase.GetCurrentMethod().Name _
+                & ", " & ex.Message, My.Resources.iconError)
+        End Try
+    End Sub
+
     Private Sub frmMain_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         Try
             ' While the left button is held, the window follows the cursor. The fixed +4 and +30
