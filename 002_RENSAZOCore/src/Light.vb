@@ -24,4 +24,17 @@ Public Class Light
 
     'Sets fading to color to what color to scale to when the HighColor is reached.
     Public HighTempColorTemp As Byte
+
+    ''' <summary>
+    ''' Factory defaults, the same as a new TxDataStruct sends: light on, no effects.
+    ''' </summary>
+    Public Sub New()
+        LightColor = New Color(255, 128, 255)
+        FadeToColor = New Color(0, 255, 0)
+        HighTempColor = New Color(255, 0, 0)
+        IsLightOn = True
+        ThrobSeq = 10
+        ThrobInt = 10
+        HighTempColorTemp = 50
+    End Sub
 End Class
