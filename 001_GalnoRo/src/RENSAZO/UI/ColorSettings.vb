@@ -3,7 +3,7 @@ Imports System.Windows.Media
 
 Namespace RENSAZO.UI
     ''' <summary>
-    ''' Colours of the light page and its popups (0 to 255 per channel), kept in
+    ''' Colours (0 to 255 per channel) and effects of the light page and its popups, kept in
     ''' AppSettings.LightSettings and copied into TxData, whose RUNTIME frame carries them to the
     ''' devices on the next reading tick.
     ''' </summary>
@@ -41,6 +41,13 @@ Namespace RENSAZO.UI
                 ZENMEVO.MyApplication.TxData.highTempRed = .HighTempColor.red
                 ZENMEVO.MyApplication.TxData.highTempGreen = .HighTempColor.green
                 ZENMEVO.MyApplication.TxData.highTempBlue = .HighTempColor.blue
+                ZENMEVO.MyApplication.TxData.isLightEnable = .IsLightOn
+                ZENMEVO.MyApplication.TxData.isHighTempEnable = .IsHighColorTemp
+                ZENMEVO.MyApplication.TxData.isFadeEnable = .IsFadeTo
+                ZENMEVO.MyApplication.TxData.isThrobEnable = .IsStrobeOn
+                ZENMEVO.MyApplication.TxData.highTempTemp = .HighTempColorTemp
+                ZENMEVO.MyApplication.TxData.throbSequence = .ThrobSeq
+                ZENMEVO.MyApplication.TxData.throbFadeInterval = .ThrobInt
             End With
         End Sub
 
@@ -154,6 +161,76 @@ Namespace RENSAZO.UI
             Get
                 Return ToBrush(Light.HighTempColor)
             End Get
+        End Property
+
+        Public Property LightOff As Boolean
+            Get
+                Return Not Light.IsLightOn
+            End Get
+            Set(ByVal value As Boolean)
+                Light.IsLightOn = Not value
+                Changed()
+            End Set
+        End Property
+
+        Public Property HighTempOn As Boolean
+            Get
+                Return Light.IsHighColorTemp
+            End Get
+            Set(ByVal value As Boolean)
+                Light.IsHighColorTemp = value
+                Changed()
+            End Set
+        End Property
+
+        Public Property FadeOn As Boolean
+            Get
+                Return Light.IsFadeTo
+            End Get
+            Set(ByVal value As Boolean)
+                Light.IsFadeTo = value
+                Changed()
+            End Set
+        End Property
+
+        Public Property ThrobOn As Boolean
+            Get
+                Return Light.IsStrobeOn
+            End Get
+            Set(ByVal value As Boolean)
+                Light.IsStrobeOn = value
+                Changed()
+            End Set
+        End Property
+
+        Public Property HighTempTemp As Byte
+            Get
+                Return Light.HighTempColorTemp
+            End Get
+            Set(ByVal value As Byte)
+                Light.HighTempColorTemp = value
+                Changed()
+            End Set
+        End Property
+
+        Public Property ThrobSequence As Byte
+            Get
+                Return Light.ThrobSeq
+            End Get
+            Set(ByVal value As Byte)
+                Light.ThrobSeq = value
+                Changed()
+            End Set
+        End Property
+
+        Public Property ThrobInterval As Byte
+            Get
+                Return Light.ThrobInt
+            End Get
+            Set(ByVal value As Byte)
+                Light.ThrobInt = value
+                Changed()
+            End Set
         End Property
     End Class
 End Namespace

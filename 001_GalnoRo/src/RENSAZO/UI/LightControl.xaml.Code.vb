@@ -85,6 +85,15 @@ Public Class LightControl
         TempColorBindFade.Source = ColorBucket
         BindingOperations.SetBinding(FadeColorDisplay, Button.BackgroundProperty, TempColorBindFade)
 
+        ' The effects and their settings.
+        DisableLightCheckBox.SetBinding(CheckBox.IsCheckedProperty, New Binding("LightOff") With {.Source = ColorBucket})
+        HighTempColorCheckBox.SetBinding(CheckBox.IsCheckedProperty, New Binding("HighTempOn") With {.Source = ColorBucket})
+        FadeToColorCheckBox.SetBinding(CheckBox.IsCheckedProperty, New Binding("FadeOn") With {.Source = ColorBucket})
+        ThrobCheckBox.SetBinding(CheckBox.IsCheckedProperty, New Binding("ThrobOn") With {.Source = ColorBucket})
+        HighTempColorSlider.SetBinding(Slider.ValueProperty, New Binding("HighTempTemp") With {.Source = ColorBucket})
+        ThrobSlider.SetBinding(Slider.ValueProperty, New Binding("ThrobSequence") With {.Source = ColorBucket})
+        ThrobIntervalSlider.SetBinding(Slider.ValueProperty, New Binding("ThrobInterval") With {.Source = ColorBucket})
+
     End Sub
 End Class
 End Namespace
