@@ -21,10 +21,12 @@ Namespace RENSAZO.UI
         End Sub
 
         ''' <summary>
-        ''' Runs however the popup window is closed, so the devices always return to their profile.
+        ''' Runs however the popup window is closed. A device holds an override speed until it gets
+        ''' a profile, so the running profile is sent again.
         ''' </summary>
         Private Sub FanControlPopup_Unloaded() Handles Me.Unloaded
             MyApplication.TxData.Manual = False
+            MyApplication.SendProfileData()
         End Sub
     End Class
 End Namespace
