@@ -15,14 +15,6 @@ Namespace DevExpress.Xpf.Gauges
     Public MustInherit Class ValueIndicatorBase
         Inherits FrameworkElement
         Public Shared ReadOnly ValueProperty As DependencyProperty = DependencyProperty.Register("Value", GetType(Double), GetType(ValueIndicatorBase), New PropertyMetadata(0.0))
-        Public Property Value As Double
-            Get
-                Return CDbl(GetValue(ValueProperty))
-            End Get
-            Set(ByVal value As Double)
-                SetValue(ValueProperty, value)
-            End Set
-        End Property
     End Class
 
     Public Class ArcScaleNeedle
