@@ -2158,7 +2158,7 @@ Partial Public Class frmMain
         '
         'LabelExtreme
         '
-        Me.LabelExtreme.Location = New System.Drawing.Point(255, 30)
+        Me.LabelExtreme.Location = New System.Drawing.Point(240, 30)
         Me.LabelExtreme.Name = "LabelExtreme"
         Me.LabelExtreme.Size = New System.Drawing.Size(80, 15)
         Me.LabelExtreme.Text = "Extreme"
@@ -2166,7 +2166,7 @@ Partial Public Class frmMain
         '
         'LabelSilent
         '
-        Me.LabelSilent.Location = New System.Drawing.Point(255, 46)
+        Me.LabelSilent.Location = New System.Drawing.Point(240, 46)
         Me.LabelSilent.Name = "LabelSilent"
         Me.LabelSilent.Size = New System.Drawing.Size(80, 15)
         Me.LabelSilent.Text = "Silent"
@@ -2174,7 +2174,7 @@ Partial Public Class frmMain
         '
         'LabelUser
         '
-        Me.LabelUser.Location = New System.Drawing.Point(255, 62)
+        Me.LabelUser.Location = New System.Drawing.Point(240, 62)
         Me.LabelUser.Name = "LabelUser"
         Me.LabelUser.Size = New System.Drawing.Size(80, 15)
         Me.LabelUser.Text = "Custom"
@@ -2198,8 +2198,8 @@ Partial Public Class frmMain
         '
         Dim CircularGauge3 As New Dundas.Gauges.WinControl.CircularGauge()
         CircularGauge3.Name = "Default"
-        CircularGauge3.Location = New Dundas.Gauges.WinControl.GaugeLocation(30!, 28!)
-        CircularGauge3.Size = New Dundas.Gauges.WinControl.GaugeSize(40!, 40!)
+        CircularGauge3.Location = New Dundas.Gauges.WinControl.GaugeLocation(30!, 26!)
+        CircularGauge3.Size = New Dundas.Gauges.WinControl.GaugeSize(40!, 48!)
         Dim CircularScale3 As New Dundas.Gauges.WinControl.CircularScale()
         CircularScale3.Name = "Default"
         CircularScale3.Minimum = 0
@@ -2224,20 +2224,23 @@ Partial Public Class frmMain
         Dim GaugeLabel3 As New Dundas.Gauges.WinControl.GaugeLabel()
         GaugeLabel3.Name = "User"
         GaugeLabel3.Text = "Custom"
-        GaugeLabel3.Location = New Dundas.Gauges.WinControl.GaugeLocation(0!, 50!)
+        GaugeLabel3.Font = New System.Drawing.Font("Verdana", 6.0!)
+        GaugeLabel3.Location = New Dundas.Gauges.WinControl.GaugeLocation(0!, 45!)
         GaugeLabel3.Size = New Dundas.Gauges.WinControl.GaugeSize(30!, 10!)
         Me.ModeKnob.Labels.Add(GaugeLabel3)
         Dim GaugeLabel4 As New Dundas.Gauges.WinControl.GaugeLabel()
         GaugeLabel4.Name = "Silent"
         GaugeLabel4.Text = "Silent"
-        GaugeLabel4.Location = New Dundas.Gauges.WinControl.GaugeLocation(35!, 68!)
-        GaugeLabel4.Size = New Dundas.Gauges.WinControl.GaugeSize(30!, 7!)
+        GaugeLabel4.Font = New System.Drawing.Font("Verdana", 6.0!)
+        GaugeLabel4.Location = New Dundas.Gauges.WinControl.GaugeLocation(40!, 62!)
+        GaugeLabel4.Size = New Dundas.Gauges.WinControl.GaugeSize(24!, 7!)
         Me.ModeKnob.Labels.Add(GaugeLabel4)
         Dim GaugeLabel5 As New Dundas.Gauges.WinControl.GaugeLabel()
         GaugeLabel5.Name = "Performance"
         GaugeLabel5.Text = "Extreme"
-        GaugeLabel5.Location = New Dundas.Gauges.WinControl.GaugeLocation(70!, 50!)
-        GaugeLabel5.Size = New Dundas.Gauges.WinControl.GaugeSize(30!, 10!)
+        GaugeLabel5.Font = New System.Drawing.Font("Verdana", 6.0!)
+        GaugeLabel5.Location = New Dundas.Gauges.WinControl.GaugeLocation(72!, 45!)
+        GaugeLabel5.Size = New Dundas.Gauges.WinControl.GaugeSize(28!, 10!)
         Me.ModeKnob.Labels.Add(GaugeLabel5)
         '
         'Timers
