@@ -31,10 +31,22 @@ Namespace Dundas.Charting.WinControl
         Implements IEnumerable(Of DataPoint)
 
         Private ReadOnly list As New List(Of DataPoint)
+        Private ReadOnly series As Series
         Friend XIsDate As Boolean
+
+        Friend Sub New(ByVal series As Series)
+            Me.series = series
+        End Sub
+
+        ' A change of points repaints the chart that holds the series.
+        Private Sub Changed()
+            Dim chart As Control = TryCast(series.Owner, Control)
+            If chart IsNot Nothing Then chart.Invalidate()
+        End Sub
 
         Public Sub Clear()
             list.Clear()
+            Changed()
         End Sub
 
         ' One point per row of the sources: X from xField (dates become OLE Automation dates),
@@ -50,6 +62,7 @@ Namespace Dundas.Charting.WinControl
                     .XValue = If(XIsDate, DirectCast(x, DateTime).ToOADate(), CDbl(x)),
                     .YValues = fields.Select(Function(f) CDbl(row(f))).ToArray()})
             Next
+            Changed()
         End Sub
 
         Default Public ReadOnly Property Item(ByVal index As Integer) As DataPoint
@@ -75,7 +88,7 @@ Namespace Dundas.Charting.WinControl
 
     Public Class Series
         Inherits NamedElement
-        Public ReadOnly Property Points As New DataPointCollection
+        Public ReadOnly Property Points As DataPointCollection
         Public Property LegendText As String = ""
         Public Property ChartType As SeriesChartType = SeriesChartType.Line
         Public Property XValueType As ChartValueTypes = ChartValueTypes.Auto
@@ -85,6 +98,10 @@ Namespace Dundas.Charting.WinControl
         Public Property BorderWidth As Integer = 1
         Public Property ShadowColor As Color
         Public Property ShadowOffset As Integer
+
+        Public Sub New()
+            Points = New DataPointCollection(Me)
+        End Sub
     End Class
 
     Public Class LabelStyle
