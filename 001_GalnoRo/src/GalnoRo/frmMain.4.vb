@@ -154,7 +154,8 @@ Partial Public Class frmMain
             If Not myRENSAZO.Software.RunMinimized Then
                 Me.WindowState = FormWindowState.Normal
             Else
-                Me.Hide()
+                ' Hidden after Load, as a Hide during Load is undone by the Show that raised it.
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide))
             End If
 
             ' Forces the user profile to be sent on the first SendReceive.
