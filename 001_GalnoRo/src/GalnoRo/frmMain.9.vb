@@ -333,7 +333,7 @@ Partial Public Class frmMain
                 Else
                     _Location.X += 33
                 End If
-                If 1 = objIniFile.GetInteger("MainButtons", "FanRPMButton", 0) Then
+                If 1 = objIniFile.GetInteger("MainButtons", "FanRPMButton", 1) Then
 
                 Else
                     _Location.X += 32
@@ -353,7 +353,7 @@ Partial Public Class frmMain
                 Else
                     _Location.X += 33
                 End If
-                If 1 = objIniFile.GetInteger("MainButtons", "SystemInfoButton", 0) Then
+                If 1 = objIniFile.GetInteger("MainButtons", "SystemInfoButton", 1) Then
 
                 Else
                     _Location.X += 32
@@ -364,10 +364,10 @@ Partial Public Class frmMain
                     .Location = _Location
                     _Location.X += .Width - 1
                 End With
-                ' Buttons that are switched off are neither moved nor hidden here; they keep the
-                ' location they already had.
+                ' Buttons that are switched off are hidden, so they neither show nor take clicks
+                ' where the designer put them.
                 If 0 = objIniFile.GetInteger("MainButtons", "TemperatureButton", 1) Then
-
+                    Me.menuButton_temperature.Hide()
                 Else
                     With Me.menuButton_temperature
                         .BackgroundImage = myGraphics.MenuButtons.Temperature
@@ -377,7 +377,7 @@ Partial Public Class frmMain
                     End With
                 End If
                 If 0 = objIniFile.GetInteger("MainButtons", "FanRPMButton", 1) Then
-
+                    Me.menuButton_fanrpm.Hide()
                 Else
                     With Me.menuButton_fanrpm
                         .BackgroundImage = myGraphics.MenuButtons.FanRPM
@@ -386,7 +386,7 @@ Partial Public Class frmMain
                     End With
                 End If
                 If 0 = objIniFile.GetInteger("MainButtons", "StatisticGrafButton", 1) Then
-
+                    Me.menuButton_graphs.Hide()
                 Else
                     With Me.menuButton_graphs
                         .BackgroundImage = myGraphics.MenuButtons.Graphs
@@ -405,7 +405,7 @@ Partial Public Class frmMain
 
                     End With
                 Else
-
+                    Me.menuButton_fansettings.Hide()
                 End If
                 If 1 = objIniFile.GetInteger("MainButtons", "SettingsButton", 0) Then
                     'Settings
@@ -416,11 +416,11 @@ Partial Public Class frmMain
                         _Location.X += .Width - 1
                     End With
                 Else
-
+                    Me.menuButton_settings.Hide()
                 End If
                 ' The SystemInfoButton key decides the menuButton_temperaturesettings button.
                 If 0 = objIniFile.GetInteger("MainButtons", "SystemInfoButton", 1) Then
-
+                    Me.menuButton_temperaturesettings.Hide()
                 Else
                     With Me.menuButton_temperaturesettings
                         .BackgroundImage = myGraphics.MenuButtons.TemperatureSetup
