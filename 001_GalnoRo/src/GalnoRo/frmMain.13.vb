@@ -109,7 +109,7 @@ Partial Public Class frmMain
                         ' Upper bound follows the currently stored threshold, e.g. 50 °C allows a
                         ' delay of 0 to 30. Lowering the threshold later does not recheck a saved
                         ' delay.
-                        Change_NumericTextBox(myRENSAZO.Temperature(myRENSAZO.Software.TemperatureIndex).Alarm.Delay, myNumericUpDownTextBox_TempDelay.Text, myRENSAZO.Temperature(myRENSAZO.Software.TemperatureIndex).Alarm.Threshold - 36, 0)
+                        Change_NumericTextBox(myRENSAZO.Temperature(myRENSAZO.Software.TemperatureIndex).Alarm.Delay, myNumericUpDownTextBox_TempDelay.Text, myRENSAZO.Temperature(myRENSAZO.Software.TemperatureIndex).Alarm.Threshold - 68, 0)
                     Else
                         Change_NumericTextBox(myRENSAZO.Temperature(myRENSAZO.Software.TemperatureIndex).Alarm.Delay, myNumericUpDownTextBox_TempDelay.Text, myRENSAZO.Temperature(myRENSAZO.Software.TemperatureIndex).Alarm.Threshold - 20, 0)
                     End If
