@@ -125,11 +125,10 @@ Partial Public Class frmMain
             data(0) = &H11
             data(1) = lineno
 
-            If text.Length < 20 Then
+            If Len(text) < 20 Then
                 ' Pads short text with spaces so every position from 1 to 20 exists. For example,
-                ' "CPU 45" (6 characters) gets 14 spaces. A Nothing text throws here and is only
-                ' reported by the Catch.
-                text &= StrDup(20 - text.Length, " ")
+                ' "CPU 45" (6 characters) gets 14 spaces, and a Nothing text (no line ticked) 20.
+                text &= StrDup(20 - Len(text), " ")
             End If
             Dim i As Byte
             ' Exactly 20 characters go into data(2)..data(21), so the array must hold at least 22
