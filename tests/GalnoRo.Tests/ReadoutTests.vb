@@ -165,21 +165,27 @@ Public Class ReadoutTests
     Public Sub LcdSendsTickedLinesInRotation()
         Dim form = Start()
         Tick(form, 2)
-        For Each box In {form.myCheckBox_EnableLCD, form.myCheckBox_LCDF1, form.myCheckBox_LCDT1, form.myCheckBox_LCDUser}
+        Dim text = Function(f As Byte()) f(1) & ":" & New String(f.Skip(2).Take(20).Select(Function(b) ChrW(b)).ToArray())
+        ' the display on with no line ticked shows blank lines
+        Raise(form.myCheckBox_EnableLCD, "OnClick", EventArgs.Empty)
+        Tick(form)
+        Assert.Equal({"0:" & Space(20), "1:" & Space(20)}, Sent(&H11).Select(text))
+        Assert.Single(ErrorLog(form))
+        For Each box In {form.myCheckBox_LCDF1, form.myCheckBox_LCDT1, form.myCheckBox_LCDUser}
             Raise(box, "OnClick", EventArgs.Empty)
         Next
-        Dim text = Function(f As Byte()) f(1) & ":" & New String(f.Skip(2).Take(20).Select(Function(b) ChrW(b)).ToArray())
         Dim before = Frames().Count
         Tick(form, 4)
         Dim lines = Sent(&H11, before).Select(text).ToList()
         Dim degree = ChrW(1)
-        Assert.Equal({"0:FAN SPEED           ", "1:834 RPM  //  200 RPM",
-                      "0:LIQUID TEMPERATURE  ", "1:41.3 " & degree & "C  //  60.0 " & degree & "C",
+        ' the rotation goes on from its second entry
+        Assert.Equal({"0:LIQUID TEMPERATURE  ", "1:41.3 " & degree & "C  //  60.0 " & degree & "C",
                       "0:    Contoso Ltd.    ", "1:  ChillControl IV   ",
-                      "0:FAN SPEED           ", "1:834 RPM  //  200 RPM"}, lines)
+                      "0:FAN SPEED           ", "1:834 RPM  //  200 RPM",
+                      "0:LIQUID TEMPERATURE  ", "1:41.3 " & degree & "C  //  60.0 " & degree & "C"}, lines)
         ' a longer name is cut to the display's 20 characters
         form.TextBox_FanName.Text = "FAN OF THE FRONT RADIATOR"
-        Tick(form, 3)
+        Tick(form, 2)
         Assert.Equal("0:FAN OF THE FRONT RAD", text(Sent(&H11).Last(Function(f) f(1) = 0)))
     End Sub
 
