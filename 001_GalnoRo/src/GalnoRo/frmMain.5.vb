@@ -46,7 +46,7 @@ Partial Public Class frmMain
     ''' Builds datagram $10 with the running mode in data(6) and writes it to the device. On a short
     ''' or failed write it stops Timer1, logs the counts and closes the form.
     ''' </summary>
-    Private Function Datagram_pc2scp_runtimesettings(ByRef handle As UInt32, ByRef data() As Byte, ByRef BytesWriteRequest As Int32, ByRef BytesSucceed As Int32) As Int32
+    Private Function Datagram_pc2scp_runtimesettings(ByRef handle As UInt64, ByRef data() As Byte, ByRef BytesWriteRequest As Int32, ByRef BytesSucceed As Int32) As Int32
         '		*	datagram-id: 	$10
         '		*	datagram-length:indeterminate	some datastream have a fixed length, others don't...
         Dim rt As Integer
@@ -114,7 +114,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Builds datagram $11, which writes one text line to the device display. lineno is 1-based.
     ''' </summary>
-    Private Function Datagram_pc2scp_displine(ByRef handle As UInt32, ByRef data() As Byte, ByRef BytesWriteRequest As Int32, ByRef BytesSucceed As Int32, ByVal lineno As Byte, ByVal text As String) As Int32
+    Private Function Datagram_pc2scp_displine(ByRef handle As UInt64, ByRef data() As Byte, ByRef BytesWriteRequest As Int32, ByRef BytesSucceed As Int32, ByVal lineno As Byte, ByVal text As String) As Int32
         '*	datagram-id: 	$11
         '*	datagram-length: 	13 or 21 bytes (byte 1..11 or 1..19).
         'NOTE: value 2 = line #2, etc. And value 1 = line #1
@@ -160,7 +160,7 @@ Partial Public Class frmMain
     ''' Builds datagram $12 from the fan 1 setpoint, the running mode and the amount the sensor is
     ''' above the setpoint. Bytes 2 to 4 and 7 to 9 are the same on every call.
     ''' </summary>
-    Private Function Datagram_pc2scp_userprofile(ByRef handle As UInt32, ByRef data() As Byte, ByRef BytesWriteRequest As Int32, ByRef BytesSucceed As Int32) As Int32
+    Private Function Datagram_pc2scp_userprofile(ByRef handle As UInt64, ByRef data() As Byte, ByRef BytesWriteRequest As Int32, ByRef BytesSucceed As Int32) As Int32
         '*	datagram-id: 	$12
         '*	datagram-length: 	9 bytes (byte 1..9)
         Dim rt As Integer
