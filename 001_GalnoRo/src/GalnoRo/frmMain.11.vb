@@ -84,6 +84,7 @@ Partial Public Class frmMain
 
             ''Displays
             myCheckBox_EnableLED.Image = myTickmark(myRENSAZO.Software.LCDLEDDisplays.LEDActive)
+            myCheckBox_EnableLEDNotify.Image = myTickmark(myRENSAZO.Software.LCDLEDDisplays.LEDNotify)
             myNumericUpDownTextBox_ColorR.Text = myRENSAZO.Software.LCDLEDDisplays.LED_ColorR
             myNumericUpDownTextBox_ColorG.Text = myRENSAZO.Software.LCDLEDDisplays.LED_ColorG
             myNumericUpDownTextBox_ColorB.Text = myRENSAZO.Software.LCDLEDDisplays.LED_ColorB
