@@ -65,7 +65,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub SettingsPanelChoicesWorkAndSurviveCloseAndNextStart()
         Dim form = Open()
-        For Each box In {form.myCheckBox_Minimized, form.myCheckBox_EnableLog, form.myCheckBox_EnableLEDNotify, form.myCheckBox_EnableLCD}
+        For Each box In {form.myCheckBox_Minimized, form.myCheckBox_EnableLEDNotify, form.myCheckBox_EnableLCD, form.myCheckBox_EnableLog}
             Click(box)
         Next
         ' logging: a time-stamped log with its header, then a row at each tick of its timer
@@ -362,9 +362,17 @@ Public Class SettingsTests
         Shell("w=$(xdotool search --onlyvisible --name ""^Fan Control$"" | tail -1); xdotool mousemove --window $w " & x & " " & y & " sleep 0.3 click 1 sleep 0.7")
     End Sub
 
-    ''' <summary>The ids of the programs started from a folder (the bracket keeps the shell itself out).</summary>
-    Private Shared Function Programs(folder As String) As String
-        Return Shell("pgrep -f [" & folder(0) & "]" & folder.Substring(1))
+    ''' <summary>The programs running from a folder's App.exe (as a restart names it).</summary>
+    Private Shared Function Programs(folder As String) As Integer()
+        Dim found As New List(Of Integer)
+        For Each entry In Directory.GetDirectories("/proc")
+            Dim id As Integer
+            Try
+                If Integer.TryParse(Path.GetFileName(entry), id) AndAlso File.ReadAllText(Path.Combine(entry, "cmdline")).Contains(folder & "/App.exe") Then found.Add(id)
+            Catch ex As Exception
+            End Try
+        Next
+        Return found.ToArray()
     End Function
 
     Private Shared Function Saved(file As String) As myRENSAZOSettings
@@ -406,18 +414,18 @@ Public Class SettingsTests
             Dim s = Saved(settingsFile)
             Assert.True(s.Software.ConvertToFahrenheit)
             Assert.Equal({104.0F, 122.0F, 140.0F, 9.0F}, {s.Fan(1).Regulation.Setpoint, s.Fan(1).Regulation.SensorInput, s.Temperature(1).Alarm.Threshold, s.Temperature(1).Alarm.Delay})
-            Assert.True(WaitFor(Function() Programs(copy) <> "" AndAlso Shell("xdotool search --onlyvisible --name ""^Fan Control$""") <> ""))
+            Assert.True(WaitFor(Function() Programs(copy).Length > 0 AndAlso Shell("xdotool search --onlyvisible --name ""^Fan Control$""") <> ""))
             Threading.Thread.Sleep(1000)
             File.Delete(settingsFile)
             ClickAt(450, 11)
-            Assert.True(WaitFor(Function() Programs(copy) = ""))
+            Assert.True(WaitFor(Function() Programs(copy).Length = 0))
             s = Saved(settingsFile)
             Assert.True(s.Software.ConvertToFahrenheit)
             Assert.Equal(104.0F, s.Fan(1).Regulation.Setpoint)
         Finally
             If Not program.HasExited Then program.Kill()
-            For Each id In Programs(copy).Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
-                Process.GetProcessById(CInt(id)).Kill()
+            For Each id In Programs(copy)
+                Process.GetProcessById(id).Kill()
             Next
             program.Dispose()
             Directory.Delete(copy, True)
