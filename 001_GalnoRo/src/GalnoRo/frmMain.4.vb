@@ -275,6 +275,7 @@ Partial Public Class frmMain
                 Status = SI_Write(hUSBDevice, data(0), intWriteLength, intWrite, 0)
                 System.Diagnostics.Process.Start("USBBootloader.exe")
                 Me.Close()
+                Exit Sub
             End If
 
             ' Each USB transfer is preceded by a 20 ms pause.
