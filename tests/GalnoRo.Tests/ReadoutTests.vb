@@ -7,18 +7,10 @@ Imports Dundas.Gauges.WinControl
 Public Class ReadoutTests
     Implements IDisposable
 
-    ' The temperature limits are module variables that the Fahrenheit switch converts in place.
-    Private ReadOnly limits As Dictionary(Of FieldInfo, Object) = GetType(define).GetFields().ToDictionary(Function(f) f, Function(f) f.GetValue(Nothing))
     Private ReadOnly ini As String = Path.Combine(Folder, "CCIVSettings.ini")
 
     Public Sub Dispose() Implements IDisposable.Dispose
         MainWindow.Dispose()
-        File.Delete(ini)
-        For Each limit In limits
-            limit.Key.SetValue(Nothing, limit.Value)
-        Next
-        Environment.SetEnvironmentVariable("SIUSBXP_FAIL_READ", Nothing)
-        Environment.SetEnvironmentVariable("SIUSBXP_FAN_STALL", Nothing)
     End Sub
 
     ''' <summary>Opens the window on device COOLER; only Tick moves it on (the real Timer1 is held).</summary>
@@ -26,10 +18,6 @@ Public Class ReadoutTests
         Dim form = Open(debug:=False, device:="COOLER", temperature:=celsius)
         form.Timer1.Stop()
         Return form
-    End Function
-
-    Private Shared Function Field(form As frmMain, name As String) As Object
-        Return GetType(frmMain).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(form)
     End Function
 
     ''' <summary>The frames with the given id written after the first skip frames.</summary>
@@ -50,11 +38,6 @@ Public Class ReadoutTests
         Dim e As New MouseEventArgs(MouseButtons.Left, 1, 5, If(up, 5, 20), 0)
         Raise(button, "OnMouseDown", e)
         Raise(button, "OnMouseUp", e)
-    End Sub
-
-    Private Shared Sub Type(box As TextBox, text As String)
-        box.Text = text
-        Raise(box, "OnLostFocus", EventArgs.Empty)
     End Sub
 
     Private Shared Function ErrorLog(form As frmMain) As String()

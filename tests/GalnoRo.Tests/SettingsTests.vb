@@ -1,6 +1,5 @@
 Imports System.Drawing
 Imports System.Runtime.InteropServices
-Imports System.Runtime.Serialization.Formatters.Binary
 
 ''' <summary>
 ''' The settings panel, fan and sensor names, the Reset button, the numeric text boxes and the OEM
@@ -9,25 +8,15 @@ Imports System.Runtime.Serialization.Formatters.Binary
 Public Class SettingsTests
     Implements IDisposable
 
-    ' The temperature limits are module variables that the Fahrenheit switch converts in place.
-    Private ReadOnly limits As Dictionary(Of FieldInfo, Object) = GetType(define).GetFields().ToDictionary(Function(f) f, Function(f) f.GetValue(Nothing))
     Private ReadOnly ini As String = Path.Combine(Folder, "CCIVSettings.ini")
     ' The data log is written to the current folder.
     Private ReadOnly logs As String() = Directory.GetFiles(Environment.CurrentDirectory, "*.log")
 
     Public Sub Dispose() Implements IDisposable.Dispose
         MainWindow.Dispose()
-        File.Delete(ini)
         File.Delete(Path.Combine(Folder, "settings.rensazo"))
-        RestoreLimits()
         For Each log In NewLogs()
             File.Delete(log)
-        Next
-    End Sub
-
-    Private Sub RestoreLimits()
-        For Each limit In limits
-            limit.Key.SetValue(Nothing, limit.Value)
         Next
     End Sub
 
@@ -44,20 +33,6 @@ Public Class SettingsTests
         Return form
     End Function
 
-    Private Shared Sub Click(control As Control)
-        Raise(control, "OnClick", EventArgs.Empty)
-    End Sub
-
-    Private Shared Sub MouseClick(control As Control)
-        Raise(control, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-    End Sub
-
-    ''' <summary>Types a value into a numeric box and leaves it.</summary>
-    Private Shared Sub Leave(box As TextBox, text As String)
-        box.Text = text
-        Raise(box, "OnLostFocus", EventArgs.Empty)
-    End Sub
-
     Private Shared Function Preview(form As frmMain) As Integer
         Return CType(form.PictureBox_LEDColor.BackgroundImage, Bitmap).GetPixel(10, 10).ToArgb()
     End Function
@@ -73,7 +48,7 @@ Public Class SettingsTests
         form.Timer_LogEntry.Stop()
         Dim log = NewLogs().Single()
         Assert.Matches("^\d{14}\.log$", Path.GetFileName(log))
-        Leave(form.myNumericUpDownTextBox_LogInterval, "3")
+        Type(form.myNumericUpDownTextBox_LogInterval, "3")
         [Call](form, "Timer_LogEntry_Tick", Nothing, EventArgs.Empty)
         [Call](form, "Timer_LogEntry_Tick", Nothing, EventArgs.Empty)
         Assert.Equal(3000, form.Timer_LogEntry.Interval)
@@ -82,11 +57,11 @@ Public Class SettingsTests
         Assert.StartsWith("Date", rows(0))
         Assert.Equal(4, rows(2).Split(ControlChars.Tab).Skip(1).Count(Function(v) v <> ""))
         ' statistics window of the gauges
-        Leave(form.myNumericUpDownTextBox_Statistics, "7")
+        Type(form.myNumericUpDownTextBox_Statistics, "7")
         Assert.Equal(7.0, form.FanGauge1.Values("Default").CalculatedValues("Min").Period)
         Assert.Equal(7.0, form.TempGauge1.Values("Default").CalculatedValues("Average").Period)
         ' LED colour and its preview; with the LED box ticked the preview is grey
-        Leave(form.myNumericUpDownTextBox_ColorR, "0")
+        Type(form.myNumericUpDownTextBox_ColorR, "0")
         Assert.Equal(Color.FromArgb(0, 255, 255).ToArgb(), Preview(form))
         Click(form.myCheckBox_EnableLED)
         Assert.Equal(Color.FromArgb(128, 128, 128).ToArgb(), Preview(form))
@@ -142,7 +117,7 @@ Public Class SettingsTests
         Click(form.myCheckBox_FanAlarmEnabled)
         For Each entry In {(form.myNumericUpDownTextBox_TempAlarmThreshold, "50"), (form.myNumericUpDownTextBox_TempDelay, "3"), (form.myNumericUpDownTextBox_Setpoint, "30"),
                            (form.myNumericUpDownTextBox_SensorInput, "40"), (form.myNumericUpDownTextBox_FanAlarmThreshold, "900"), (form.myNumericUpDownTextBox_FanAlarmHysteresis, "80")}
-            Leave(entry.Item1, entry.Item2)
+            Type(entry.Item1, entry.Item2)
         Next
         Assert.Equal(New Object() {50.0F, 3.0F, True, 30.0F, 40.0F, 900.0F, 80.0F, True}, Values(form))
         MouseClick(form.subMenuButton_Reset)
@@ -158,8 +133,8 @@ Public Class SettingsTests
         Assert.Equal({158.0F, 68.0F, 140.0F, 68.0F, 45.0F, 9.0F, 68.0F, 113.0F, 140.0F, 158.0F},
                      {TEMP_ALARM_ON_HIGH, TEMP_ALARM_ON_LOW, TEMP_SETPOINT_HIGH, TEMP_SETPOINT_LOW, TEMP_SENSORINPUT_HIGH, TEMP_SENSORINPUT_LOW, TEMP_HUD_LOW, TEMP_HUD_CAUTION, TEMP_HUD_WARNING, TEMP_HUD_HIGH})
         Assert.Equal("°F", form.labelSetpoint.Text)
-        Leave(form.myNumericUpDownTextBox_Setpoint, "120")
-        Leave(form.myNumericUpDownTextBox_TempDelay, "20")
+        Type(form.myNumericUpDownTextBox_Setpoint, "120")
+        Type(form.myNumericUpDownTextBox_TempDelay, "20")
         MouseClick(form.subMenuButton_Reset)
         Assert.Equal(New Object() {140.0F, 9.0F, False, 104.0F, 122.0F, 200.0F, 50.0F, False}, Values(form))
         ' and back
@@ -169,7 +144,6 @@ Public Class SettingsTests
 
         ' A start in Fahrenheit converts the limits once and the stored values not again.
         Click(form.myCheckBox_Fahrenheit)
-        RestoreLimits()
         form = Reopen()
         Assert.Equal(New Object() {140.0F, 9.0F, False, 104.0F, 122.0F, 200.0F, 50.0F, False}, Values(form))
         Assert.Equal({158.0F, 140.0F, 45.0F, 68.0F}, {TEMP_ALARM_ON_HIGH, TEMP_SETPOINT_HIGH, TEMP_SENSORINPUT_HIGH, TEMP_HUD_LOW})
@@ -268,7 +242,7 @@ Public Class SettingsTests
                 End Select
             End Function
         For Each entry In cases
-            Leave(entry.Item1, entry.Item2)
+            Type(entry.Item1, entry.Item2)
             Assert.Equal(entry.Item3, stored(entry.Item1))
             Assert.Equal(entry.Item3.ToString(), entry.Item1.Text)
         Next
@@ -281,7 +255,7 @@ Public Class SettingsTests
             (form.myNumericUpDownTextBox_Setpoint, "200", 140.0F), (form.myNumericUpDownTextBox_Setpoint, "50", 68.0F), (form.myNumericUpDownTextBox_Setpoint, "100", 100.0F),
             (form.myNumericUpDownTextBox_SensorInput, "200", 145.0F), (form.myNumericUpDownTextBox_SensorInput, "100", 109.0F)}
         For Each entry In cases
-            Leave(entry.Item1, entry.Item2)
+            Type(entry.Item1, entry.Item2)
             Assert.Equal(entry.Item3, stored(entry.Item1))
         Next
     End Sub
@@ -315,7 +289,6 @@ Public Class SettingsTests
 
         ' Missing keys take their defaults; their four buttons start where the fixed strip does.
         MainWindow.Dispose()
-        RestoreLimits()
         File.WriteAllLines(ini, {"[OEM]", "OEM=1"})
         form = Open()
         s = Settings(form)
@@ -340,66 +313,23 @@ Public Class SettingsTests
         AssertStrip(100, form.menuButton_capL, form.menuButton_temperature, form.menuButton_graphs, form.menuButton_fansettings, form.menuButton_settings, form.menuButton_capR)
     End Sub
 
-    ''' <summary>Runs a shell command line and gives its output.</summary>
-    Private Shared Function Shell(command As String) As String
-        Using p = Process.Start(New ProcessStartInfo("sh", "-c '" & command & "'") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim output = p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-            Return output.Trim()
-        End Using
-    End Function
-
-    Private Shared Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 20) As Boolean
-        For i As Integer = 1 To seconds * 4
-            If condition() Then Return True
-            Threading.Thread.Sleep(250)
-        Next
-        Return False
-    End Function
-
     ''' <summary>Clicks a point of the program's window, given in its own coordinates.</summary>
     Private Shared Sub ClickAt(x As Integer, y As Integer)
-        Shell("w=$(xdotool search --onlyvisible --name ""^Fan Control$"" | tail -1); xdotool mousemove --window $w " & x & " " & y & " sleep 0.3 click 1 sleep 0.7")
+        Script("w=$(xdotool search --onlyvisible --name ""^Fan Control$"" | tail -1); xdotool mousemove --window $w " & x & " " & y & " sleep 0.3 click 1 sleep 0.7")
     End Sub
-
-    ''' <summary>The programs running from a folder's App.exe (as a restart names it).</summary>
-    Private Shared Function Programs(folder As String) As Integer()
-        Dim found As New List(Of Integer)
-        For Each entry In Directory.GetDirectories("/proc")
-            Dim id As Integer
-            Try
-                If Integer.TryParse(Path.GetFileName(entry), id) AndAlso File.ReadAllText(Path.Combine(entry, "cmdline")).Contains(folder & "/App.exe") Then found.Add(id)
-            Catch ex As Exception
-            End Try
-        Next
-        Return found.ToArray()
-    End Function
-
-    Private Shared Function Saved(file As String) As myRENSAZOSettings
-        Using stream = IO.File.OpenRead(file)
-            Return CType(New BinaryFormatter().Deserialize(stream), myRENSAZOSettings)
-        End Using
-    End Function
 
     <Fact>
     Public Sub RunAtStartupAndFahrenheitRestartInTheProgram()
         ' A copy of the program with a home of its own for Mono's registry, whose Run key it makes
         ' as every Windows has it.
-        Dim copy = Path.Combine(Path.GetTempPath(), "galnoro-" & Guid.NewGuid().ToString("N"))
+        Dim copy = CopyOfProgram()
         Dim home = Path.Combine(copy, "home")
         Dim run = Path.Combine(home, ".mono/registry/CurrentUser/software/microsoft/windows/currentversion/run")
         Dim values = Path.Combine(run, "values.xml")
-        Dim settingsFile = Path.Combine(copy, "settings.rensazo")
         Directory.CreateDirectory(run)
-        For Each f In Directory.GetFiles(Folder).Where(Function(n) n.EndsWith(".exe") Or n.EndsWith(".dll"))
-            File.Copy(f, Path.Combine(copy, Path.GetFileName(f)))
-        Next
-        Dim start As New ProcessStartInfo("mono", "App.exe -debug") With {.WorkingDirectory = copy, .UseShellExecute = False}
-        start.EnvironmentVariables("HOME") = home
-        start.EnvironmentVariables.Remove("SIUSBXP_DEVICES")
-        Dim program = Process.Start(start)
+        Dim program = StartProgram(copy, home)
         Try
-            Assert.True(WaitFor(Function() Shell("xdotool search --onlyvisible --name ""^Fan Control$""") <> ""))
+            Assert.True(WaitFor(Function() Script("xdotool search --onlyvisible --name ""^Fan Control$""") <> ""))
             Threading.Thread.Sleep(1000)
             ClickAt(332, 365)
             ' Run at system start writes the program's path under the Run key, and unticked deletes it.
@@ -411,24 +341,19 @@ Public Class SettingsTests
             ' and, closed, saves them as it found them.
             ClickAt(19, 95)
             Assert.True(program.WaitForExit(20000))
-            Dim s = Saved(settingsFile)
+            Dim s = Saved(copy)
             Assert.True(s.Software.ConvertToFahrenheit)
             Assert.Equal({104.0F, 122.0F, 140.0F, 9.0F}, {s.Fan(1).Regulation.Setpoint, s.Fan(1).Regulation.SensorInput, s.Temperature(1).Alarm.Threshold, s.Temperature(1).Alarm.Delay})
-            Assert.True(WaitFor(Function() Programs(copy).Length > 0 AndAlso Shell("xdotool search --onlyvisible --name ""^Fan Control$""") <> ""))
+            Assert.True(WaitFor(Function() Programs(copy).Length > 0 AndAlso Script("xdotool search --onlyvisible --name ""^Fan Control$""") <> ""))
             Threading.Thread.Sleep(1000)
-            File.Delete(settingsFile)
+            File.Delete(Path.Combine(copy, "settings.rensazo"))
             ClickAt(450, 11)
             Assert.True(WaitFor(Function() Programs(copy).Length = 0))
-            s = Saved(settingsFile)
+            s = Saved(copy)
             Assert.True(s.Software.ConvertToFahrenheit)
             Assert.Equal(104.0F, s.Fan(1).Regulation.Setpoint)
         Finally
-            If Not program.HasExited Then program.Kill()
-            For Each id In Programs(copy)
-                Process.GetProcessById(id).Kill()
-            Next
-            program.Dispose()
-            Directory.Delete(copy, True)
+            RemoveProgram(copy)
         End Try
     End Sub
 End Class

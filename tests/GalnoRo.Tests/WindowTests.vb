@@ -1,6 +1,5 @@
 Imports System.Drawing
 Imports System.Runtime.CompilerServices
-Imports System.Runtime.Serialization.Formatters.Binary
 
 ''' <summary>Skins, graphs, system info, firmware update, the tray menu and the window itself.</summary>
 Public Class WindowTests
@@ -10,16 +9,9 @@ Public Class WindowTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         MainWindow.Dispose()
-        For Each name In {"WMI_ROOT", "USBBOOTLOADER_RECORD", "BROWSER_RECORD"}
-            Environment.SetEnvironmentVariable(name, Nothing)
-        Next
-        File.Delete(Path.Combine(Folder, "CCIVSettings.ini"))
-        ' programs a process-level test started (and their restarts) are ended by their ids
+        ' programs a process-level test started (and their restarts)
         For Each copy In Started
-            For Each id In Programs(copy)
-                Sh("kill " & id)
-            Next
-            Directory.Delete(copy, True)
+            RemoveProgram(copy)
         Next
     End Sub
 
@@ -42,9 +34,9 @@ Public Class WindowTests
         Assert.Equal(2, Settings(form).Software.SelectedSkin)
         Assert.Contains("Restart", Notice())
         Notice("")
-        Item(form, "itemOcean").PerformClick()
+        Field(form, "itemOcean").PerformClick()
         Assert.DoesNotContain("Restart", Notice())
-        Item(form, "itemNight").PerformClick()
+        Field(form, "itemNight").PerformClick()
         Assert.Equal(1, Settings(form).Software.SelectedSkin)
         Assert.Contains("Restart", Notice())
     End Sub
@@ -53,7 +45,7 @@ Public Class WindowTests
     Public Sub ChartsShowTheLastMinuteOfTemperatureAndFan()
         Dim form = Open()
         Tick(form, 3)
-        Click(form.menuButton_graphs)
+        MouseClick(form.menuButton_graphs)
         Assert.True(form.PanelGraphs.Visible)
         For Each pair In {(form.TempChart, form.TempGauge1), (form.FanChart, form.FanGauge1)}
             Dim points = pair.Item1.Series(0).Points, axis = pair.Item1.ChartAreas("Default").AxisX
@@ -86,7 +78,7 @@ Public Class WindowTests
         Environment.SetEnvironmentVariable("WMI_ROOT", root)
         Dim form = Open()
         Dim lines = Function(button As Control) As String()
-                        Click(button)
+                        MouseClick(button)
                         Return form.InfoBoxmain.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray()
                     End Function
         Dim bios = lines(form.SysInfoButton_BIOS)
@@ -116,7 +108,6 @@ Public Class WindowTests
     Public Sub SetModeSendsTheBootloaderPacketOfTheModeStartsTheUpdaterAndCloses()
         Dim record = Path.Combine(Folder, "bootloader.txt")
         File.Delete(record)
-        Environment.SetEnvironmentVariable("USBBOOTLOADER_RECORD", record)
         ' tray mode item, OEM ini, bytes 0-7 of the packet
         Dim cases = {("itemPerformance", False, New Byte() {&H10, 0, &HFF, 0, 0, 0, 0, &H99}),
                      ("itemSilent", False, New Byte() {&H10, 0, &HFF, 0, 0, 0, 1, &H99}),
@@ -124,7 +115,8 @@ Public Class WindowTests
                      ("itemUser", True, New Byte() {&H10, 0, &HFF, 0, 100, 100, 1, &H99})}
         For Each c In cases
             Dim form = Open(debug:=False, device:="COOLER")
-            Item(form, c.Item1).PerformClick()
+            Environment.SetEnvironmentVariable("USBBOOTLOADER_RECORD", record)
+            Field(form, c.Item1).PerformClick()
             If c.Item2 Then File.WriteAllText(Path.Combine(Folder, "CCIVSettings.ini"), "[OEM]" & vbLf & "OEM=1" & vbLf)
             Notice("")
             Raise(form.Button_FW_SetMode, "OnClick", EventArgs.Empty)
@@ -151,7 +143,7 @@ Public Class WindowTests
         [Call](form, "ConnectToUSBDevice")
         Assert.True(form.FirmwareUpdate)
         Assert.True(WaitFor(Function() File.Exists(record)))
-        Item(form, "itemUpdate").PerformClick()
+        Field(form, "itemUpdate").PerformClick()
         Assert.True(form.PanelFWUpdate.Visible)
         Assert.False(form.PanelTemperature.Visible Or form.PanelGraphs.Visible Or form.PanelSettings.Visible)
     End Sub
@@ -160,7 +152,7 @@ Public Class WindowTests
     Public Sub TrayMenuAboutHelpOpenDoubleClickAndRestore()
         Assert.Null(Assembly.GetEntryAssembly())
         Dim form = Open()
-        Item(form, "itemAbout").PerformClick()
+        Field(form, "itemAbout").PerformClick()
         Assert.True(Global.My.MyProject.Forms.frmAbout.Visible)
         Global.My.MyProject.Forms.frmAbout.Close()
         Global.My.MyProject.Forms.frmAbout = Nothing
@@ -169,19 +161,19 @@ Public Class WindowTests
         Dim links = Path.Combine(Folder, "links"), record = Path.Combine(Folder, "browser.txt"), path0 = Environment.GetEnvironmentVariable("PATH")
         Directory.CreateDirectory(Path.Combine(links, "http:", "www.vendor.example"))
         Dim browser = Path.GetFullPath(Path.Combine(Repository(), "stubs", "browser", "xdg-open"))
-        Sh("ln -sf '" & browser & "' '" & Path.Combine(links, address.Replace("//", "/")) & "'")
+        Script("ln -sf '" & browser & "' '" & Path.Combine(links, address.Replace("//", "/")) & "'")
         File.Delete(record)
         Environment.SetEnvironmentVariable("BROWSER_RECORD", record)
         Environment.SetEnvironmentVariable("PATH", links & ":" & path0)
         Try
-            Item(form, "itemHelp").PerformClick()
+            Field(form, "itemHelp").PerformClick()
             Assert.True(WaitFor(Function() File.Exists(record)))
             Assert.Equal({address}, File.ReadAllLines(record))
         Finally
             Environment.SetEnvironmentVariable("PATH", path0)
         End Try
         form.Hide()
-        Item(form, "itemOpen").PerformClick()
+        Field(form, "itemOpen").PerformClick()
         Assert.True(form.Visible)
         form.WindowState = FormWindowState.Minimized
         form.Hide()
@@ -189,9 +181,9 @@ Public Class WindowTests
         Assert.True(form.Visible)
         Assert.Equal(FormWindowState.Normal, form.WindowState)
         ' Restore: the defaults are saved, then the restart (which throws here)
-        Item(form, "itemPerformance").PerformClick()
+        Field(form, "itemPerformance").PerformClick()
         Notice("")
-        Item(form, "itemRestore").PerformClick()
+        Field(form, "itemRestore").PerformClick()
         Assert.Equal(0, Saved(Folder).Software.RunningMode)
         Assert.Contains("Restart", Notice())
     End Sub
@@ -213,13 +205,13 @@ Public Class WindowTests
         mouse("OnMouseDown", MouseButtons.Right, 400, 300)
         mouse("OnMouseMove", MouseButtons.Right, 450, 320)
         Assert.Equal(New Point(200, 150), form.Location)
-        Click(form.minimizeButton)
+        MouseClick(form.minimizeButton)
         Assert.False(form.Visible)
         form.Show()
         ' Close: a last runtime frame (Extreme: mode byte 0), then settings.rensazo
-        Click(form.LabelExtreme)
+        MouseClick(form.LabelExtreme)
         Dim before = Frames().Count
-        Click(form.closeButton)
+        MouseClick(form.closeButton)
         Assert.True(form.IsDisposed)
         Dim last = Frames().Skip(before).First()
         Assert.Equal(New Byte() {&H10, 0, 0, 0, 0, 0, 0}, last.Take(7))
@@ -239,12 +231,12 @@ Public Class WindowTests
 
     <Fact>
     Public Sub SkinBoxRestartsTheProgramInTheNewSkin()
-        Dim copy = CopyOfFolder("skin")
-        Dim first = StartIn(copy)
+        Dim copy = CopyOfFolder()
+        Dim first = StartProgram(copy)
         Dim window = WindowOf(first)
         Assert.True(Background(window).B < 30)
         ' the settings panel, then Blue from the skin box
-        Sh("xdotool mousemove --window " & window & " 330 365 click 1; sleep 1; xdotool mousemove --window " & window & " 210 220 click 1; sleep 1; xdotool mousemove --window " & window & " 150 254 click 1")
+        Script("xdotool mousemove --window " & window & " 330 365 click 1; sleep 1; xdotool mousemove --window " & window & " 210 220 click 1; sleep 1; xdotool mousemove --window " & window & " 150 254 click 1")
         Dim restarted = 0
         Assert.True(WaitFor(Function()
                                 restarted = Programs(copy).FirstOrDefault(Function(p) p <> first.Id)
@@ -258,12 +250,12 @@ Public Class WindowTests
     <Fact>
     Public Sub TrayRestoreRestartsWithDefaultsAndExitEndsTheProgram()
         Dim form = Open()
-        Item(form, "itemPerformance").PerformClick()
+        Field(form, "itemPerformance").PerformClick()
         [Call](form, "SaveMySettings")
         MainWindow.Dispose()
-        Dim copy = CopyOfFolder("tray")
+        Dim copy = CopyOfFolder()
         File.Copy(Path.Combine(Folder, "settings.rensazo"), Path.Combine(copy, "settings.rensazo"))
-        Dim first = StartIn(copy)
+        Dim first = StartProgram(copy)
         TrayMenu(WindowOf(first), 120)   ' Restore factory default
         Dim restarted = 0
         Assert.True(WaitFor(Function()
@@ -278,14 +270,6 @@ Public Class WindowTests
 
     ' ---- helpers ----
 
-    Private Shared Function Item(form As frmMain, name As String) As MenuItem
-        Return CType(GetType(frmMain).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form), MenuItem)
-    End Function
-
-    Private Shared Sub Click(control As Control)
-        Raise(control, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
-    End Sub
-
     ' The repository these tests were built from.
     Private Shared Function Repository(<CallerFilePath> Optional source As String = "") As String
         Return Path.GetFullPath(Path.Combine(Path.GetDirectoryName(source), "..", ".."))
@@ -298,55 +282,11 @@ Public Class WindowTests
         Return label.Text
     End Function
 
-    Private Shared Function Saved(dir As String) As myRENSAZOSettings
-        Using file = New FileStream(Path.Combine(dir, "settings.rensazo"), FileMode.Open)
-            Return CType(New BinaryFormatter().Deserialize(file), myRENSAZOSettings)
-        End Using
-    End Function
-
-    Private Shared Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 10) As Boolean
-        Dim until = DateTime.Now.AddSeconds(seconds)
-        Do Until condition()
-            If DateTime.Now > until Then Return False
-            Threading.Thread.Sleep(200)
-            Application.DoEvents()
-        Loop
-        Return True
-    End Function
-
-    Private Shared Function Sh(command As String) As String
-        Dim script = Path.GetTempFileName()
-        File.WriteAllText(script, command)
-        Using shell = Process.Start(New ProcessStartInfo("sh", script) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim output = shell.StandardOutput.ReadToEnd()
-            shell.WaitForExit()
-            File.Delete(script)
-            Return output
-        End Using
-    End Function
-
-    ' A copy of the test folder's programs (no settings), where a started program may restart.
-    Private Function CopyOfFolder(name As String) As String
-        Dim copy = Path.Combine(Path.GetTempPath(), "galnoro-" & name & "-" & Process.GetCurrentProcess().Id)
-        If Directory.Exists(copy) Then Directory.Delete(copy, True)
-        Directory.CreateDirectory(copy)
-        For Each file In Directory.GetFiles(Folder).Where(Function(f) f.EndsWith(".exe") Or f.EndsWith(".dll"))
-            IO.File.Copy(file, Path.Combine(copy, Path.GetFileName(file)))
-        Next
+    ' A copy of the program that is ended and removed after the test.
+    Private Function CopyOfFolder() As String
+        Dim copy = CopyOfProgram()
         Started.Add(copy)
         Return copy
-    End Function
-
-    Private Shared Function StartIn(dir As String) As Process
-        Dim start As New ProcessStartInfo("mono", "App.exe -debug") With {.WorkingDirectory = dir, .UseShellExecute = False}
-        start.EnvironmentVariables.Remove("SIUSBXP_DEVICES")
-        Return Process.Start(start)
-    End Function
-
-    ' The ids of the programs running in a folder.
-    Private Shared Function Programs(dir As String) As Integer()
-        Return Sh("for p in /proc/[0-9]*; do [ ""$(readlink $p/cwd)"" = '" & dir & "' ] && grep -qa App.exe $p/cmdline && echo ${p#/proc/}; done").
-            Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(s) CInt(s)).ToArray()
     End Function
 
     ' The main window of a started program: a "Fan Control" window of the X client that came last
@@ -355,7 +295,7 @@ Public Class WindowTests
         Application.DoEvents()
         Dim window As Long = 0
         WaitFor(Function()
-                    Dim found = Sh("xdotool search --onlyvisible --name '^Fan Control$'").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                    Dim found = Script("xdotool search --onlyvisible --name '^Fan Control$'").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
                     If found.Length > 0 Then window = found.Select(Function(w) CLng(w)).Max()
                     Return window <> 0 AndAlso Not program.HasExited
                 End Function, 30)
@@ -365,7 +305,7 @@ Public Class WindowTests
 
     Private Shared Function Background(window As Long) As Color
         Dim png = Path.Combine(Path.GetTempPath(), "galnoro-window.png")
-        Sh("import -window " & window & " '" & png & "'")
+        Script("import -window " & window & " '" & png & "'")
         Using image As New Bitmap(png)
             Background = image.GetPixel(5, 150)
         End Using
@@ -376,7 +316,7 @@ Public Class WindowTests
     ' screen's corner (beside the notification popup) and right-clicked, and the menu item y
     ' pixels below the click is clicked.
     Private Shared Sub TrayMenu(window As Long, y As Integer)
-        Sh("base=$((" & window & " & ~0x1fffff)); for w in $(xwininfo -root -children | grep -oE '^ +0x[0-9a-f]+'); do " &
+        Script("base=$((" & window & " & ~0x1fffff)); for w in $(xwininfo -root -children | grep -oE '^ +0x[0-9a-f]+'); do " &
            "[ $((w & ~0x1fffff)) -eq $base ] && xprop -id $w _NET_WM_ICON | grep -q Icon && xprop -id $w WM_NAME | grep -q '= $' && " &
            "for c in $w $(xwininfo -children -id $w | grep -oE '^ +0x[0-9a-f]+'); do xdotool windowmap $c; done; done; " &
            "sleep 1; xdotool mousemove 5 200 click 3; sleep 1; xdotool mousemove 35 " & (200 + y) & " click 1")
