@@ -215,7 +215,8 @@ Namespace Dundas.Charting.WinControl
             Dim palette() As Color = {Color.Yellow, Color.DeepSkyBlue, Color.Lime, Color.OrangeRed}
             Dim lg As Legend = If(Legends.Count > 0, Legends(0), New Legend)
             Dim lx As Single = plot.X
-            g.SetClip(plot)
+            ' A few pixels above and below are kept, so a line on the lowest or highest value shows.
+            g.SetClip(RectangleF.Inflate(plot, 0, 4))
             For i As Integer = 0 To Series.Count - 1
                 Dim s As Series = Series(i)
                 Using p As New Pen(Pick(s.Color, palette(i Mod palette.Length)), Math.Max(1, s.BorderWidth))

@@ -279,7 +279,7 @@ Namespace RENSAZO.UI
          MyApplication.hFrame.KnobControl.ExtremeName = "Trigger"
          MyApplication.hFrame.KnobControl.SilentName = "Trigger"
          MyApplication.hFrame.KnobControl.CustomName = "Trigger"
-
+         UpdateDiagram()
       End Sub
 
    End Class

@@ -30,6 +30,7 @@ Public Class Initialize
             Me.WindowState = Windows.WindowState.Normal
         End If
         Debug.Print("Initializing (Window loaded)")
+        MyApplication.hInitialize = Me
         MyApplication.Run()
     End Sub
 
