@@ -239,6 +239,7 @@ Public Class Connection
                 ' to this device, and its status is not checked.
                 errStatus = SI_SetTimeouts(1000, 1000)
             Else
+                Write = False
                 Device.Connected = False
             End If
 

@@ -149,13 +149,14 @@ Public Class Data
         Dim serailObj As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
 
         Try
-            Using streamWriter As Stream = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.Write, FileShare.None)
+            Using streamWriter As Stream = New FileStream(fileName, FileMode.Create, FileAccess.Write, FileShare.None)
                 'Save information
 
                 serailObj.Serialize(streamWriter, obj)
             End Using
         Catch ex As Exception
             Debug.Print("SaveSettings (error): Has thrown an exception! " & ex.Message)
+            Throw New LCSException("Failed to save settings", ex.Message, DateTime.Now)
         End Try
     End Sub
 

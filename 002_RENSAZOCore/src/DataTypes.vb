@@ -93,14 +93,14 @@ Public Class Skin
     End Function
 
     ''' <summary>
-    ''' Keeps the saved skin if it is still on disk. Otherwise it takes the second name in
-    ''' sorted order, so the list needs at least two entries.
+    ''' Keeps the saved skin if it is still on disk. Otherwise it takes the first name in
+    ''' sorted order, so the list needs at least one entry.
     ''' </summary>
     Public Sub CheckDefaultSkin()
         For Each s As String In ListofSkins
             If DefualtSkin = s Then Exit Sub
         Next
-        DefualtSkin = ListofSkins.Item(1)
+        DefualtSkin = ListofSkins.Item(0)
     End Sub
 
 End Class
@@ -175,8 +175,11 @@ Path.DirectorySeparatorChar & "Debug"
             Next
         Catch ex As Exception
         End Try
-        ListOfLanguage.Sort()
-        ListOfNames.Sort()
+        ' Sorted together by name, so each name keeps its code at the same index.
+        Dim names As Object() = ListOfNames.ToArray(), codes As Object() = ListOfLanguage.ToArray()
+        Array.Sort(names, codes)
+        ListOfNames = New ArrayList(names)
+        ListOfLanguage = New ArrayList(codes)
     End Sub
 
     ''' <summary>
@@ -285,7 +288,7 @@ Public Class SharedData
         Dim sFilePath As String = sPath & Path.DirectorySeparatorChar & FileName
         Try
             Dim myWriter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
-            Using FStream As Stream = New FileStream(sFilePath, FileMode.OpenOrCreate, FileAccess.Write, FileShare.None)
+            Using FStream As Stream = New FileStream(sFilePath, FileMode.Create, FileAccess.Write, FileShare.None)
                 myWriter.Serialize(FStream, Me)
             End Using
 

@@ -45,7 +45,8 @@ Public Class ThreeStateSwitchControl
     ''' <remarks>Used for binding to a property.  Switch position are defined in the ProfileType enum.  </remarks>
     Public Shared ReadOnly CurrentSwitchPositionProperty As DependencyProperty = DependencyProperty.Register("CurrentSwitchPosition", GetType(ProfileMgmt.ProfileType), GetType(ThreeStateSwitchControl), New UIPropertyMetadata(ProfileMgmt.ProfileType.Custom, AddressOf CurrentSwitchPositionChanged))
 
-    Private _handleRotationTransform As New RotateTransform
+    ' The angle of the default position, Custom, whose change callback does not run.
+    Private _handleRotationTransform As New RotateTransform(-45)
 
     ''' <summary>
     ''' Event that triggers when the switch positon has been changed, returns the switch position
@@ -191,6 +192,7 @@ Public Class ThreeStateSwitchControl
             Case ProfileMgmt.ProfileType.Custom
                 threeSwitch._handleRotationTransform.Angle = -45
         End Select
+        threeSwitch.CurrentSwitchPosition = threeSwitch.KnobPosition
 
     End Sub
 

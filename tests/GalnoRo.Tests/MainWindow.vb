@@ -37,7 +37,7 @@ Friend Module MainWindow
             limit.Key.SetValue(Nothing, limit.Value)
         Next
         File.Delete(Path.Combine(Folder, "CCIVSettings.ini"))
-        For Each name In {"SIUSBXP_FAIL_READ", "SIUSBXP_FAN_STALL", "WMI_ROOT", "USBBOOTLOADER_RECORD", "BROWSER_RECORD"}
+        For Each name In {"SIUSBXP_FAIL_READ", "SIUSBXP_FAIL_WRITE", "SIUSBXP_FAN_STALL", "WMI_ROOT", "USBBOOTLOADER_RECORD", "BROWSER_RECORD"}
             Environment.SetEnvironmentVariable(name, Nothing)
         Next
     End Sub

@@ -190,6 +190,10 @@ Public Class ReadoutTests
         Assert.Equal({"40/10", "41/9", "41/8", "45/4", "60/1"}, profiles())
         ' the stand-in's fan follows the last profile: setpoint 60 above the liquid
         Assert.Equal(600.0, Reading(form.FanGauge1))
+        ' the second fan's sensor input keeps to the window of its own setpoint
+        MouseClick(form.subMenuButton_F2)
+        SpinButton(form.myNumericUpDown_Setpoint, up:=True)
+        Assert.Equal({20.0F, 25.0F}, {Settings(form).Fan(2).Regulation.Setpoint, Settings(form).Fan(2).Regulation.SensorInput})
     End Sub
 
     <Fact>
@@ -265,5 +269,15 @@ Public Class ReadoutTests
         Assert.Equal({"Try again", "BytesSucceed 16", "BytesReadRequest 32", "Status 0", "SI_SUCCESS 0"}, log.Take(5))
         Assert.Contains("Error reading USB. Read  0 of  32 bytes. Application is aborting. Reset hardware and try again.", log)
         Assert.False(form.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub AShortWriteClosesTheWindowWithNoReadAfterIt()
+        Dim form = Start()
+        Tick(form)
+        Environment.SetEnvironmentVariable("SIUSBXP_FAIL_WRITE", "1")
+        Tick(form)
+        Assert.False(form.Visible)
+        Assert.DoesNotContain(ErrorLog(form), Function(l) l.EndsWith("Try again"))
     End Sub
 End Class

@@ -140,6 +140,8 @@ Public Class SettingsTests
         ' and back
         Click(form.myCheckBox_Fahrenheit)
         Assert.Equal(New Object() {60.0F, 5.0F, False, 40.0F, 50.0F, 200.0F, 50.0F, False}, Values(form))
+        Assert.Equal({70.0F, 20.0F, 60.0F, 20.0F, 25.0F, 5.0F, 20.0F, 45.0F, 60.0F, 70.0F},
+                     {TEMP_ALARM_ON_HIGH, TEMP_ALARM_ON_LOW, TEMP_SETPOINT_HIGH, TEMP_SETPOINT_LOW, TEMP_SENSORINPUT_HIGH, TEMP_SENSORINPUT_LOW, TEMP_HUD_LOW, TEMP_HUD_CAUTION, TEMP_HUD_WARNING, TEMP_HUD_HIGH})
         Assert.Equal("°C", form.labelSetpoint.Text)
 
         ' A start in Fahrenheit converts the limits once and the stored values not again.

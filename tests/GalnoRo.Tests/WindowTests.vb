@@ -102,6 +102,9 @@ Public Class WindowTests
         bios = lines(form.SysInfoButton_BIOS)
         Assert.Contains("BIOSVersion: ", bios)
         Assert.Contains("Manufacturer: ", bios)
+        ' another menu button takes the panel's place
+        MouseClick(form.menuButton_graphs)
+        Assert.False(form.PanelTemperatureSettings.Visible)
     End Sub
 
     <Fact>

@@ -144,7 +144,13 @@ Partial Public Class frmMain
             Else
                 surface.FillRegion(newBrush, rectPathRegion)
             End If
+            surface.Dispose()
+            rectPathRegion.Dispose()
+            newBrush.Dispose()
+            browns.Dispose()
+            Dim previous As Image = PictureBox_LEDColor.BackgroundImage
             PictureBox_LEDColor.BackgroundImage = bm
+            If previous IsNot Nothing Then previous.Dispose()
             PictureBox_LEDColor.Refresh()
         Catch ex As Exception
             NotifyMsg("Error in " & System.Reflection.MethodBase.GetCurrentMethod().Name & ", " & ex.Message, My.Resources.iconError)

@@ -161,10 +161,10 @@ Partial Public Class frmMain
     ''' <remarks></remarks>
     Private Sub LoadMySettings()
         Try
-            Dim sFile As IO.Stream = New IO.FileStream(Application.StartupPath & "\settings.rensazo", IO.FileMode.Open)
-            Dim objFormatter As BinaryFormatter = New BinaryFormatter()
-            myRENSAZO = CType(objFormatter.Deserialize(sFile), myRENSAZOSettings)
-            sFile.Close()
+            Using sFile As IO.Stream = New IO.FileStream(Application.StartupPath & "\settings.rensazo", IO.FileMode.Open)
+                Dim objFormatter As BinaryFormatter = New BinaryFormatter()
+                myRENSAZO = CType(objFormatter.Deserialize(sFile), myRENSAZOSettings)
+            End Using
 
         Catch ex As Exception
             ' Any failure falls back to factory defaults. This includes a missing file on first
@@ -539,21 +539,21 @@ Partial Public Class frmMain
                 myRENSAZO.Fan(i).Regulation.SensorInput = CInt((myRENSAZO.Fan(i).Regulation.SensorInput - 32) / 1.8)
 
                 'Convert Temperature Definitions
-                TEMP_ALARM_ON_HIGH = TEMP_ALARM_ON_HIGH
-                TEMP_ALARM_ON_LOW = TEMP_ALARM_ON_LOW
-                TEMP_ALARM_OFF_HIGH = TEMP_ALARM_OFF_HIGH
-                TEMP_ALARM_OFF_LOW = TEMP_ALARM_OFF_LOW
+                TEMP_ALARM_ON_HIGH = CSng((TEMP_ALARM_ON_HIGH - 32) / 1.8)
+                TEMP_ALARM_ON_LOW = CSng((TEMP_ALARM_ON_LOW - 32) / 1.8)
+                TEMP_ALARM_OFF_HIGH = CSng((TEMP_ALARM_OFF_HIGH - 32) / 1.8)
+                TEMP_ALARM_OFF_LOW = CSng((TEMP_ALARM_OFF_LOW - 32) / 1.8)
 
-                TEMP_SETPOINT_HIGH = TEMP_SETPOINT_HIGH
-                TEMP_SETPOINT_LOW = TEMP_SETPOINT_LOW
+                TEMP_SETPOINT_HIGH = CSng((TEMP_SETPOINT_HIGH - 32) / 1.8)
+                TEMP_SETPOINT_LOW = CSng((TEMP_SETPOINT_LOW - 32) / 1.8)
 
-                TEMP_SENSORINPUT_HIGH = TEMP_SENSORINPUT_HIGH
-                TEMP_SENSORINPUT_LOW = TEMP_SENSORINPUT_LOW
+                TEMP_SENSORINPUT_HIGH = CSng(TEMP_SENSORINPUT_HIGH / 1.8)
+                TEMP_SENSORINPUT_LOW = CSng(TEMP_SENSORINPUT_LOW / 1.8)
 
-                TEMP_HUD_LOW = TEMP_HUD_LOW
-                TEMP_HUD_CAUTION = TEMP_HUD_CAUTION
-                TEMP_HUD_WARNING = TEMP_HUD_WARNING
-                TEMP_HUD_HIGH = TEMP_HUD_HIGH
+                TEMP_HUD_LOW = CSng((TEMP_HUD_LOW - 32) / 1.8)
+                TEMP_HUD_CAUTION = CSng((TEMP_HUD_CAUTION - 32) / 1.8)
+                TEMP_HUD_WARNING = CSng((TEMP_HUD_WARNING - 32) / 1.8)
+                TEMP_HUD_HIGH = CSng((TEMP_HUD_HIGH - 32) / 1.8)
             Next
             labelAlarmOFF.Text = "°C"
             labelAlarmON.Text = "°C"

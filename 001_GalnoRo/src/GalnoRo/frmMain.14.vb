@@ -88,7 +88,8 @@ Partial Public Class frmMain
             frmNotification.myNOTIFYSHOW = 1000
             frmNotification.Show()
         Catch ex As Exception
-            NotifyMsg("Error in " & System.Reflection.MethodBase.GetCurrentMethod().Name & ", " & ex.Message, My.Resources.iconError)
+            ' Reporting this failure through NotifyMsg would fail the same way again, without end.
+            Debug.Print("Error in " & System.Reflection.MethodBase.GetCurrentMethod().Name & ", " & ex.Message)
         End Try
     End Sub
 
@@ -313,6 +314,7 @@ Partial Public Class frmMain
                     ' Math.Round rounds halves to even, so 42.5 shows as 42 and 43.5 as 44.
                     myGR.DrawString(Math.Round(myNumber), myFont, myBrush, -1, 1)
                 End If
+                myFont.Dispose()
 
                 Dim myhIcon As IntPtr = mybmp.GetHicon
                 Dim Systray0_BMP As Icon = Icon.FromHandle(myhIcon)
@@ -325,6 +327,8 @@ Partial Public Class frmMain
                 myGR.Dispose()
                 Systray0_BMP.Dispose()
             End If
+            myBrush.Dispose()
+            myPen.Dispose()
 
         Catch ex As Exception
             NotifyMsg("Error in " & System.Reflection.MethodBase.GetCurrentMethod().Name & ", " & ex.Message, My.Resources.iconError)

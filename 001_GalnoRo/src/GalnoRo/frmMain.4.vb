@@ -287,6 +287,7 @@ Partial Public Class frmMain
             If (intWrite <> intReadLength) Or (Status <> SI_SUCCESS) Then
                 Timer1.Stop()
                 Me.Close()
+                Exit Sub
             End If
 
             Dim intCurrentLine As Integer = 0
@@ -394,8 +395,10 @@ Partial Public Class frmMain
                     WriteToErrorLog(1, "SI_SUCCESS" & Str(SI_SUCCESS))
                     NotifyMsg("Error reading USB. Read " & Str(intWrite) & " of " & Str(intReadLength) & " bytes. Application is aborting. Reset hardware and try again.", My.Resources.iconError)
                     Me.Close()
+                    Exit Sub
                 End If
-            Else
+            End If
+            If (intWrite = intReadLength) And (Status = SI_SUCCESS) Then
                 ' Fan speeds are 16-bit, high byte first. For example, bytes 5 and 70 give
                 ' 5*256+70 = 1350 RPM. Fan 2 is in bytes 8 and 9.
                 FanGauge1.Values("Default").Value = (CLng(data(0)) * 256) + data(1)

@@ -270,6 +270,7 @@ Partial Public Class frmMain
                 Me.PanelFanSettings.Visible = False
                 Me.PanelSettings.Visible = False
                 Me.PanelFWUpdate.Visible = False
+                Me.PanelTemperatureSettings.Visible = False
             End If
 
             ' Senders are matched by Name through late binding, so every handled control needs a

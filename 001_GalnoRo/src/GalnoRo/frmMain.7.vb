@@ -82,13 +82,13 @@ Partial Public Class frmMain
                                          5 * SignChange)
                 Case myNumericUpDown_Setpoint.Name
                     Change_NumericUpDown(myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Regulation.Setpoint, define.TEMP_SETPOINT_HIGH, define.TEMP_SETPOINT_LOW, SignChange)
-                    ' Sensor input limits are offset by Fan(1)'s setpoint. A setpoint change moves
+                    ' Sensor input limits are offset by the selected fan's setpoint. A setpoint change moves
                     ' the window, so SensorInput is clamped again with step 0.
                     Change_NumericUpDown(myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Regulation.SensorInput, _
-                                         define.TEMP_SENSORINPUT_HIGH + myRENSAZO.Fan(1).Regulation.Setpoint, define.TEMP_SENSORINPUT_LOW + myRENSAZO.Fan(1).Regulation.Setpoint, 0)
+                                         define.TEMP_SENSORINPUT_HIGH + myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Regulation.Setpoint, define.TEMP_SENSORINPUT_LOW + myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Regulation.Setpoint, 0)
                 Case myNumericUpDown_SensorInput.Name
                     Change_NumericUpDown(myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Regulation.SensorInput, _
-                                         define.TEMP_SENSORINPUT_HIGH + myRENSAZO.Fan(1).Regulation.Setpoint, define.TEMP_SENSORINPUT_LOW + myRENSAZO.Fan(1).Regulation.Setpoint, SignChange)
+                                         define.TEMP_SENSORINPUT_HIGH + myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Regulation.Setpoint, define.TEMP_SENSORINPUT_LOW + myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Regulation.Setpoint, SignChange)
             End Select
            
             ' One handler serves every button, so all three groups are refreshed whichever value
@@ -276,6 +276,7 @@ Partial Public Class frmMain
                         ' below and only shows a warning.
                         regkey.DeleteValue(strDesc)
                     End If
+                    regkey.Close()
                 Case myCheckBox_EnableLog.Name
                     myRENSAZO.Software.EnableLog = Test
                     ' Show the current interval whenever logging is toggled.

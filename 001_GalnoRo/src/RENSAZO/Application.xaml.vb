@@ -68,8 +68,7 @@ Partial Public Class Application
         ' is looked up from it.
         MyRes.Source = New Uri("pack://application:,,,/StringDictionary.xaml", UriKind.Absolute)
         Application.Current.Resources.MergedDictionaries.Add(MyRes)
-        MyRes.Source = New Uri("pack://application:,,,/Properties.xaml", UriKind.Absolute)
-        Application.Current.Resources.MergedDictionaries.Add(MyRes)
+        Application.Current.Resources.MergedDictionaries.Add(New ResourceDictionary With {.Source = New Uri("pack://application:,,,/Properties.xaml", UriKind.Absolute)})
 
 #End Region
 

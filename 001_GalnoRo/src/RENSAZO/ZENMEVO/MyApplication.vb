@@ -60,8 +60,7 @@ Module MyApplication
 
         MyRes.Source = New Uri("pack://application:,,,/StringDictionary.xaml", UriKind.Absolute)
         Application.Current.Resources.MergedDictionaries.Add(MyRes)
-        MyRes.Source = New Uri("pack://application:,,,/Properties.xaml", UriKind.Absolute)
-        Application.Current.Resources.MergedDictionaries.Add(MyRes)
+        Application.Current.Resources.MergedDictionaries.Add(New ResourceDictionary With {.Source = New Uri("pack://application:,,,/Properties.xaml", UriKind.Absolute)})
         InitializeBindings()
 
         ZENMEVOTray = New SystemTray(AppSettings)
@@ -269,10 +268,16 @@ Module MyApplication
         Next
         ' The same Profile value is handed to every device thread, so all devices receive the same
         ' curve.
+        Dim TXThreads As New List(Of Thread)
         For i As Integer = 0 To NumOfConn - 1
             Dim ProgressThread As New ProfileTXObj(i, Profile)
             Dim TXThread As New Thread(AddressOf ProgressThread.SendProfileHelper)
             TXThread.Start()
+            TXThreads.Add(TXThread)
+        Next
+        ' The readings leave the devices alone until every write has ended.
+        For Each TXThread As Thread In TXThreads
+            TXThread.Join()
         Next
         WriteProfile = False
     End Sub
