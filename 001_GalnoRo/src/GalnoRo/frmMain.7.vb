@@ -82,8 +82,8 @@ Partial Public Class frmMain
                                          5 * SignChange)
                 Case myNumericUpDown_Setpoint.Name
                     Change_NumericUpDown(myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Regulation.Setpoint, define.TEMP_SETPOINT_HIGH, define.TEMP_SETPOINT_LOW, SignChange)
-                    ' Sensor input limits are offset by the selected fan's setpoint. A setpoint change moves
-                    ' the window, so SensorInput is clamped again with step 0.
+                    ' Sensor input limits are offset by the selected fan's setpoint. A setpoint
+                    ' change moves the window, so SensorInput is clamped again with step 0.
                     Change_NumericUpDown(myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Regulation.SensorInput, _
                                          define.TEMP_SENSORINPUT_HIGH + myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Regulation.Setpoint, define.TEMP_SENSORINPUT_LOW + myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Regulation.Setpoint, 0)
                 Case myNumericUpDown_SensorInput.Name
