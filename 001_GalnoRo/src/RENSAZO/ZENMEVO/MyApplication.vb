@@ -81,7 +81,7 @@ Module MyApplication
                 Conn.FWRevision.PrintString = Conn.FWRevision.GetString
             End If
             RemoveHandler Conn.DataReceived, AddressOf GetFirmwareRevision 'Unsubscribe to handler once finished. First returned value is 0.0.0.0
-            hSettings.Revision.FWVersion = ""
+            hSettings.Revision.FWVersion = Conn.FWRevision.PrintString
             Debug.Print("Update revision: " & Conn.FWRevision.PrintString)
         End If
     End Sub
