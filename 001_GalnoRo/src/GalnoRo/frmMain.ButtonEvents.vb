@@ -3,9 +3,8 @@ Imports System.Management
 Imports System.IO.Ports
 Imports System.Math
 Imports Microsoft.Win32
-Imports DundasWinChart.Chart
-Imports DundasWinGauge.RadialGauge
-Imports DundasWinGauge.LinearGauge.LinearScaleComponent
+Imports Dundas.Charting.WinControl
+Imports Dundas.Gauges.WinControl
 
 Namespace GalnoRo
 Partial Public Class frmMain
