@@ -89,12 +89,12 @@ Partial Public Class frmMain
 
             ' Both the byte count and the status must match. Unlike the display-line and
             ' user-profile writes, this failure path also closes the form.
-            If BytesSucceed <> BytesWriteRequest Or rt <> 0 Then
+            If BytesSucceed <> BytesWriteRequest Or rt <> SI_SUCCESS Then
                 Me.Timer1.Stop()
                 Me.WriteToErrorLog(1, "BytesSucceed" & Str(BytesSucceed))
                 Me.WriteToErrorLog(1, "BytesWriteRequest" & Str(BytesWriteRequest))
                 Me.WriteToErrorLog(1, "Status" & Str(USB.Status))
-                Me.WriteToErrorLog(1, "SI_SUCCESS" & Str(0))
+                Me.WriteToErrorLog(1, "SI_SUCCESS" & Str(SI_SUCCESS))
                 Me.NotifyMsg("Error writing runtime settings to device. Wrote " & Str(BytesSucceed) & _
                              " of " & Str(BytesWriteRequest) & _
                              " bytes. Application is aborting. Reset hardware and try again.", My.Resources.iconError)
@@ -141,7 +141,7 @@ Partial Public Class frmMain
             rt = USB.SI_Write(handle, data(0), BytesWriteRequest, BytesSucceed, 0)
 
             ' A failed write stops Timer1 but leaves the form open.
-            If BytesSucceed <> BytesWriteRequest Or rt <> 0 Then
+            If BytesSucceed <> BytesWriteRequest Or rt <> SI_SUCCESS Then
                 Me.Timer1.Stop()
                 Me.NotifyMsg("Error writing display characters to device. Wrote " & Str(BytesSucceed) & " of " & Str(BytesWriteRequest) & _
                              " bytes. Application is aborting. Reset hardware and try again. testnote in *Datagram_pc2scp_displine", My.Resources.iconError)
@@ -209,7 +209,7 @@ Partial Public Class frmMain
             rt = USB.SI_Write(handle, data(0), BytesWriteRequest, BytesSucceed, 0)
 
             ' A failed write stops Timer1 but leaves the form open.
-            If BytesSucceed <> BytesWriteRequest Or rt <> 0 Then
+            If BytesSucceed <> BytesWriteRequest Or rt <> SI_SUCCESS Then
                 Me.Timer1.Stop()
                 Me.NotifyMsg("Error writing user profile to device. Wrote " & Str(BytesSucceed) & " of " & Str(BytesWriteRequest) & _
                              " bytes. Application is aborting. Reset hardware and try again. testnote in*Datagram_pc2scp_userprofile", My.Resources.iconError)

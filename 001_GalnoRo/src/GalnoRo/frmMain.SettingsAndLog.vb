@@ -106,16 +106,15 @@ Partial Public Class frmMain
             LabelSilent.ForeColor = Color.DimGray
             LabelUser.ForeColor = Color.DimGray
 
-            ' Mode numbers map 0 = User, 1 = Silent, 2 = Performance. Any other value leaves all
-            ' three labels dimmed.
+            ' Any other mode leaves all three labels dimmed.
             Select Case myRENSAZO.Software.RunningMode
-                Case 0
+                Case rensazoModes.rensazo_mode_User
                     ModeKnob.Labels("User").TextColor = myGraphics.ColorScheme.Knob.Text.Color
                     LabelUser.ForeColor = Color.White
-                Case 1
+                Case rensazoModes.rensazo_mode_silent
                     ModeKnob.Labels("Silent").TextColor = myGraphics.ColorScheme.Knob.Text.Color
                     LabelSilent.ForeColor = Color.White
-                Case 2
+                Case rensazoModes.rensazo_mode_extreme
                     ModeKnob.Labels("Performance").TextColor = myGraphics.ColorScheme.Knob.Text.Color
                     LabelExtreme.ForeColor = Color.White
             End Select
@@ -228,7 +227,7 @@ Partial Public Class frmMain
             'Skin configuration
             myRENSAZO.Software.SelectedSkin = 1
 
-            myRENSAZO.Software.RunningMode = 0
+            myRENSAZO.Software.RunningMode = rensazoModes.rensazo_mode_User
 
             'Set runtime configuration
             'Display on start-up

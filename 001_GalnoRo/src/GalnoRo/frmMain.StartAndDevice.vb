@@ -21,7 +21,7 @@ Partial Public Class frmMain
             Next
 
             ' A zero handle means SI_Open never succeeded, so there is nothing to close.
-            If CDbl(USB.hUSBDevice) <> 0 Then
+            If USB.hUSBDevice <> 0 Then
                 USB.SI_Close(USB.hUSBDevice)
             End If
 
@@ -77,7 +77,6 @@ Partial Public Class frmMain
         Try
             Dim string_needle_devicename As String = "-devicename="
             Dim string_needle_debug As String = "-debug"
-            Dim string_nothing As String = ""
 
             ' Prefixes match in any case, but the device name keeps its original case. If an
             ' option is repeated, the last one wins.
@@ -178,17 +177,17 @@ Partial Public Class frmMain
             If Status = SI_SUCCESS Then
 
                 Status = SI_GetNumDevices(DeviceNumber)
-                Debug.Print("DevNum = {0}", Val(DeviceNumber))
+                Debug.Print("DevNum = {0}", DeviceNumber)
 
                 If Status = SI_SUCCESS Then
                     For intIndex = 0 To (DeviceNumber - 1)
                         Status = SI_GetProductString(intIndex, DeviceStringPtr(0), 0)
                         ' A name ending in "~" is the same device in firmware update mode.
                         If ConvertToVBString(DeviceStringPtr) = myDeviceNameStr Or ConvertToVBString(DeviceStringPtr) = (myDeviceNameStr & "~") Then
-                            hUSBDevice = Convert.ToUInt32(0)
+                            hUSBDevice = 0
 
-                            Status = SI_Open(Convert.ToUInt32(intIndex), hUSBDevice)
-                            If (Status <> SI_SUCCESS) Or (CDbl(hUSBDevice) = 0) Then
+                            Status = SI_Open(intIndex, hUSBDevice)
+                            If (Status <> SI_SUCCESS) Or (hUSBDevice = 0) Then
                                 ProgramIsClosing = True
                                 SystrayIcons(1).Visible = False
                                 Timer1.Enabled = True
@@ -246,8 +245,8 @@ Partial Public Class frmMain
             Dim intWriteLength As Integer = intPacketSize - 4
             Dim intReadLength As Integer = intPacketSize - 4
 
-            ' This packet hands control to the bootloader. RunningMode 2, 1 and 0 map to byte 6
-            ' values 0, 1 and 2 (or 1 when the OEM ini key is nonzero). After the write, the form
+            ' This packet hands control to the bootloader. Extreme, silent and user mode map to byte
+            ' 6 values 0, 1 and 2 (or 1 when the OEM ini key is nonzero). After the write, the form
             ' closes.
             If boolBootload Then
                 data(0) = &H10
@@ -255,11 +254,11 @@ Partial Public Class frmMain
                 data(2) = &HFF
                 data(3) = 0
                 Select Case myRENSAZO.Software.RunningMode
-                    Case 2
+                    Case rensazoModes.rensazo_mode_extreme
                         data(6) = 0
-                    Case 1
+                    Case rensazoModes.rensazo_mode_silent
                         data(6) = 1
-                    Case 0
+                    Case rensazoModes.rensazo_mode_User
                         If 0 = objIniFile.GetInteger("OEM", "OEM", 0) Then
                             data(6) = 2
                             data(4) = 100

@@ -148,17 +148,17 @@ Partial Public Class frmMain
                 ' This shared handler works on the default frmMain instance, not on the instance
                 ' that built the menu.
                 frmMain.ClearMenuSelection(0)
-                frmMain.myRENSAZO.Software.RunningMode = 2
+                frmMain.myRENSAZO.Software.RunningMode = rensazoModes.rensazo_mode_extreme
             End If
 
             If sender.ToString.Contains("Silent") = True Then
                 frmMain.ClearMenuSelection(0)
-                frmMain.myRENSAZO.Software.RunningMode = 1
+                frmMain.myRENSAZO.Software.RunningMode = rensazoModes.rensazo_mode_silent
             End If
 
             If sender.ToString.Contains("Custom") = True Then
                 frmMain.ClearMenuSelection(0)
-                frmMain.myRENSAZO.Software.RunningMode = 0
+                frmMain.myRENSAZO.Software.RunningMode = rensazoModes.rensazo_mode_User
             End If
 
             ' This runs after every click, not only mode clicks, and checks the item for the
@@ -336,7 +336,6 @@ Partial Public Class frmMain
         End Try
     End Sub
     Private Sub UpdateSysTrayMenu(ByVal index As Integer)
-        Dim I, J As Integer
         Try
             ' SKIN MENU ...
             If index = 1 Then
@@ -353,11 +352,11 @@ Partial Public Class frmMain
                 ' MODE MENU ...
             ElseIf index = 0 Then
                 Select Case myRENSAZO.Software.RunningMode
-                    Case 2
+                    Case rensazoModes.rensazo_mode_extreme
                         itemPerformance.Checked = True
-                    Case 1
+                    Case rensazoModes.rensazo_mode_silent
                         itemSilent.Checked = True
-                    Case 0
+                    Case rensazoModes.rensazo_mode_User
                         itemUser.Checked = True
                 End Select
                 ' The knob is updated so it matches the running mode just shown in the menu.
