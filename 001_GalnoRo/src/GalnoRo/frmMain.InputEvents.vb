@@ -236,34 +236,34 @@ Partial Public Class frmMain
     ''' These picture boxes act as checkboxes. The tick image being present is the checked state.
     ''' </summary>
     Private Sub myCheckBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles myCheckBox_Minimized.Click, myCheckBox_Fahrenheit.Click, myCheckBox_EnableLED.Click, myCheckBox_EnableLog.Click, myCheckBox_Startup.Click, myCheckBox_EnableLCD.Click, myCheckBox_LCDT1.Click, myCheckBox_LCDT2.Click, myCheckBox_LCDF2.Click, myCheckBox_LCDF1.Click, myCheckBox_LCDUser.Click, myCheckBox_TempAlarmEnabled.Click, myCheckBox_FanAlarmEnabled.Click, myCheckBox_DisplayInTaskbar.Click, myCheckBox_EnableLEDNotify.Click
-        Dim Test As Boolean
+        Dim isChecked As Boolean
         Try
             ' Read before the image is toggled. An empty image means the box was unchecked, so
-            ' Test is the new checked state.
-            Test = IIf(sender.image Is Nothing, True, False)
+            ' isChecked is the new checked state.
+            isChecked = IIf(sender.image Is Nothing, True, False)
             sender.image = IIf(sender.image Is Nothing, myGraphics.CheckBox.TickMark, Nothing)
             Select Case sender.name
                 Case myCheckBox_DisplayInTaskbar.Name
                     ' Applies only to the temperature currently selected by TemperatureIndex.
-                    myRENSAZO.Temperature(myRENSAZO.Software.TemperatureIndex).VisibleInSystemTray = Test
+                    myRENSAZO.Temperature(myRENSAZO.Software.TemperatureIndex).VisibleInSystemTray = isChecked
                     If myRENSAZO.Temperature(myRENSAZO.Software.TemperatureIndex).VisibleInSystemTray Then
                     End If
                 Case myCheckBox_TempAlarmEnabled.Name
-                    myRENSAZO.Temperature(myRENSAZO.Software.TemperatureIndex).Alarm.Enabled = Test
+                    myRENSAZO.Temperature(myRENSAZO.Software.TemperatureIndex).Alarm.Enabled = isChecked
                     UpdateTempSettings()
                 Case myCheckBox_FanAlarmEnabled.Name
-                    myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Alarm.Enabled = Test
+                    myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Alarm.Enabled = isChecked
                     UpdateFanSettings()
                 Case myCheckBox_Fahrenheit.Name
-                    myRENSAZO.Software.ConvertToFahrenheit = Test
+                    myRENSAZO.Software.ConvertToFahrenheit = isChecked
                     ' Stored temperature settings are converted to the new unit before the
                     ' restart, so they match it afterwards.
                     ConvertTemperatureSettings()
                     Application.Restart()
                 Case myCheckBox_Minimized.Name
-                    myRENSAZO.Software.RunMinimized = Test
+                    myRENSAZO.Software.RunMinimized = isChecked
                 Case myCheckBox_Startup.Name
-                    myRENSAZO.Software.RunOnStartup = Test
+                    myRENSAZO.Software.RunOnStartup = isChecked
                     Dim key As RegistryKey = Registry.CurrentUser
                     ' Opened writable. Entries under the per-user Run key start the program at
                     ' logon, using the path of the running executable.
@@ -278,7 +278,7 @@ Partial Public Class frmMain
                     End If
                     regkey.Close()
                 Case myCheckBox_EnableLog.Name
-                    myRENSAZO.Software.EnableLog = Test
+                    myRENSAZO.Software.EnableLog = isChecked
                     ' Show the current interval whenever logging is toggled.
                     myNumericUpDownTextBox_LogInterval.Text = myRENSAZO.Software.LogInterval
                     If Not myRENSAZO.Software.EnableLog Then
@@ -294,7 +294,7 @@ Partial Public Class frmMain
                     Timer_LogEntry.Enabled = myRENSAZO.Software.EnableLog
                     WriteToLog(0)
                 Case myCheckBox_EnableLED.Name
-                    myRENSAZO.Software.LCDLEDDisplays.LEDActive = Test
+                    myRENSAZO.Software.LCDLEDDisplays.LEDActive = isChecked
                     ' The colour text boxes are refreshed from the stored values before the LED
                     ' colour is applied.
                     myNumericUpDownTextBox_ColorR.Text = myRENSAZO.Software.LCDLEDDisplays.LED_ColorR
@@ -302,19 +302,19 @@ Partial Public Class frmMain
                     myNumericUpDownTextBox_ColorB.Text = myRENSAZO.Software.LCDLEDDisplays.LED_ColorB
                     UpdateLEDColor()
                 Case myCheckBox_EnableLEDNotify.Name
-                    myRENSAZO.Software.LCDLEDDisplays.LEDNotify = Test
+                    myRENSAZO.Software.LCDLEDDisplays.LEDNotify = isChecked
                 Case myCheckBox_EnableLCD.Name
-                    myRENSAZO.Software.LCDLEDDisplays.LCDActive = Test
+                    myRENSAZO.Software.LCDLEDDisplays.LCDActive = isChecked
                 Case myCheckBox_LCDF1.Name
-                    myRENSAZO.Software.LCDLEDDisplays.LCDShow_Fan(1) = Test
+                    myRENSAZO.Software.LCDLEDDisplays.LCDShow_Fan(1) = isChecked
                 Case myCheckBox_LCDF2.Name
-                    myRENSAZO.Software.LCDLEDDisplays.LCDShow_Fan(2) = Test
+                    myRENSAZO.Software.LCDLEDDisplays.LCDShow_Fan(2) = isChecked
                 Case myCheckBox_LCDT1.Name
-                    myRENSAZO.Software.LCDLEDDisplays.LCDShow_Temp(1) = Test
+                    myRENSAZO.Software.LCDLEDDisplays.LCDShow_Temp(1) = isChecked
                 Case myCheckBox_LCDT2.Name
-                    myRENSAZO.Software.LCDLEDDisplays.LCDShow_Temp(2) = Test
+                    myRENSAZO.Software.LCDLEDDisplays.LCDShow_Temp(2) = isChecked
                 Case myCheckBox_LCDUser.Name
-                    myRENSAZO.Software.LCDLEDDisplays.LCDShow_User = Test
+                    myRENSAZO.Software.LCDLEDDisplays.LCDShow_User = isChecked
             End Select
         Catch ex As Exception
             ' Any failure here shows the same warning and does not include the exception text.

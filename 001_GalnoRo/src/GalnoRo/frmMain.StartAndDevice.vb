@@ -294,39 +294,39 @@ Partial Public Class frmMain
             ' per tick.
             Static intLine As Integer = 1
 
-            ' Index 0 is unused, because entries are numbered from 1. LCDTempText holds the first
-            ' display line (a name). LCDFanText holds the second line (value and threshold).
-            Dim LCDTempText(10) As String
-            Dim LCDFanText(10) As String
+            ' Index 0 is unused, because entries are numbered from 1. LCDNameText holds the first
+            ' display line (a name), LCDValueText the second (value and threshold).
+            Dim LCDNameText(10) As String
+            Dim LCDValueText(10) As String
 
-            Dim tmp80 As String = " RPM"
-            Dim tmp80C As String = " " & Chr(1) & IIf(myRENSAZO.Software.ConvertToFahrenheit, "F", "C")
+            Dim rpmUnit As String = " RPM"
+            Dim temperatureUnit As String = " " & Chr(1) & IIf(myRENSAZO.Software.ConvertToFahrenheit, "F", "C")
 
-            Dim tmp1 As String
-            Dim tmp2 As String
+            Dim valueText As String
+            Dim thresholdText As String
 
             For intIndex As Integer = 1 To 2
                 If myRENSAZO.Software.LCDLEDDisplays.LCDShow_Fan(intIndex) Then
                     intCurrentLine = (intCurrentLine + 1)
-                    LCDTempText(intCurrentLine) = myRENSAZO.Fan(intIndex).Name
-                    tmp1 = FormatNumber(FanGaugeCollection.Item(intIndex).Values("Default").Value, 0) & tmp80
-                    tmp2 = FormatNumber(myRENSAZO.Fan(intIndex).Alarm.Threshold, 0) & tmp80
+                    LCDNameText(intCurrentLine) = myRENSAZO.Fan(intIndex).Name
+                    valueText = FormatNumber(FanGaugeCollection.Item(intIndex).Values("Default").Value, 0) & rpmUnit
+                    thresholdText = FormatNumber(myRENSAZO.Fan(intIndex).Alarm.Threshold, 0) & rpmUnit
                     ' Each value is right-aligned to 9 characters, giving a 20-character line. For
                     ' example, "800 RPM" (7 chars) gets 2 spaces. A value longer than 9 characters
                     ' makes StrDup throw, and the Catch handles it.
-                    LCDFanText(intCurrentLine) = tmp1 & StrDup(9 - Len(tmp1), " ") & "//" & StrDup(9 - Len(tmp2), " ") & tmp2
+                    LCDValueText(intCurrentLine) = valueText & StrDup(9 - Len(valueText), " ") & "//" & StrDup(9 - Len(thresholdText), " ") & thresholdText
                 End If
             Next
 
             For intIndex As Integer = 1 To 2
                 If myRENSAZO.Software.LCDLEDDisplays.LCDShow_Temp(intIndex) Then
                     intCurrentLine = (intCurrentLine + 1)
-                    LCDTempText(intCurrentLine) = myRENSAZO.Temperature(intIndex).Name
+                    LCDNameText(intCurrentLine) = myRENSAZO.Temperature(intIndex).Name
 
-                    tmp1 = FormatNumber(TempGaugeCollection.Item(intIndex).Values("Default").Value, 1) & tmp80C
-                    tmp2 = FormatNumber(myRENSAZO.Temperature(intIndex).Alarm.Threshold, 1) & tmp80C
+                    valueText = FormatNumber(TempGaugeCollection.Item(intIndex).Values("Default").Value, 1) & temperatureUnit
+                    thresholdText = FormatNumber(myRENSAZO.Temperature(intIndex).Alarm.Threshold, 1) & temperatureUnit
 
-                    LCDFanText(intCurrentLine) = tmp1 & StrDup(9 - Len(tmp1), " ") & "//" & StrDup(9 - Len(tmp2), " ") & tmp2
+                    LCDValueText(intCurrentLine) = valueText & StrDup(9 - Len(valueText), " ") & "//" & StrDup(9 - Len(thresholdText), " ") & thresholdText
 
                 End If
             Next
@@ -334,8 +334,8 @@ Partial Public Class frmMain
 
             If myRENSAZO.Software.LCDLEDDisplays.LCDShow_User Then
                 intCurrentLine = (intCurrentLine + 1)
-                LCDTempText(intCurrentLine) = myRENSAZO.Software.LCDLEDDisplays.LCDText0_19
-                LCDFanText(intCurrentLine) = myRENSAZO.Software.LCDLEDDisplays.LCDText20_39
+                LCDNameText(intCurrentLine) = myRENSAZO.Software.LCDLEDDisplays.LCDText0_19
+                LCDValueText(intCurrentLine) = myRENSAZO.Software.LCDLEDDisplays.LCDText20_39
             End If
 
             ' Wraps back to the first entry. When nothing is enabled, intCurrentLine is 0 and an
@@ -346,9 +346,9 @@ Partial Public Class frmMain
 
             If myRENSAZO.Software.LCDLEDDisplays.LCDActive Then
                 Thread.Sleep(20)
-                Status = Datagram_pc2scp_displine(hUSBDevice, data, intWriteLength, intWrite, 0, LCDTempText(intLine))
+                Status = Datagram_pc2scp_displine(hUSBDevice, data, intWriteLength, intWrite, 0, LCDNameText(intLine))
                 Thread.Sleep(20)
-                Status = Datagram_pc2scp_displine(hUSBDevice, data, intWriteLength, intWrite, 1, LCDFanText(intLine))
+                Status = Datagram_pc2scp_displine(hUSBDevice, data, intWriteLength, intWrite, 1, LCDValueText(intLine))
                 intLine = (intLine + 1)
             End If
 
