@@ -139,7 +139,7 @@ Partial Public Class frmMain
                     End If
                     SettingsChanged = True
                 Case myNumericUpDownTextBox_FanAlarmThreshold.Name
-                    Change_NumericTextBox(myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Alarm.Threshold, myNumericUpDownTextBox_FanAlarmThreshold.Text, 6000, 0)
+                    Change_NumericTextBox(myRENSAZO.Fan(myRENSAZO.Software.FanIndex).Alarm.Threshold, myNumericUpDownTextBox_FanAlarmThreshold.Text, define.FAN_ALARM_ON_HIGH, define.FAN_ALARM_ON_LOW)
                 Case myNumericUpDownTextBox_FanAlarmHysteresis.Name
                     ' Delay may not exceed the current fan threshold, so Threshold - Delay stays
                     ' at or above 0.

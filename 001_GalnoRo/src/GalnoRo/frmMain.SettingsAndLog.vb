@@ -311,10 +311,10 @@ Partial Public Class frmMain
             myRENSAZO.Temperature(1).Name = objIniFile.GetString("SensorSettings", "SensorName1", "LIQUID TEMPERATURE")
 
             'Configure Fan Alarms
-            myRENSAZO.Fan(1).Alarm.Threshold = CInt(objIniFile.GetInteger("FanSettings", "FanAlarmOnThreshold1", "200"))
-            myRENSAZO.Fan(2).Alarm.Threshold = CInt(objIniFile.GetInteger("FanSettings", "FanAlarmOnThreshold2", "200"))
-            myRENSAZO.Fan(1).Alarm.Delay = CInt(objIniFile.GetInteger("FanSettings", "Fan1AlarmHysteresisValue", "50"))
-            myRENSAZO.Fan(2).Alarm.Delay = CInt(objIniFile.GetInteger("FanSettings", "Fan2AlarmHysteresisValue", "50"))
+            myRENSAZO.Fan(1).Alarm.Threshold = objIniFile.GetInteger("FanSettings", "FanAlarmOnThreshold1", 200)
+            myRENSAZO.Fan(2).Alarm.Threshold = objIniFile.GetInteger("FanSettings", "FanAlarmOnThreshold2", 200)
+            myRENSAZO.Fan(1).Alarm.Delay = objIniFile.GetInteger("FanSettings", "Fan1AlarmHysteresisValue", 50)
+            myRENSAZO.Fan(2).Alarm.Delay = objIniFile.GetInteger("FanSettings", "Fan2AlarmHysteresisValue", 50)
             myRENSAZO.Fan(1).Alarm.Enabled = objIniFile.GetBoolean("FanSettings", "FanEnableSurveillance1", False)
             myRENSAZO.Fan(2).Alarm.Enabled = objIniFile.GetBoolean("FanSettings", "FanEnableSurveillance2", False)
 
@@ -571,7 +571,7 @@ Partial Public Class frmMain
     ''' <remarks></remarks>
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
-            If Convert.ToDouble(hUSBDevice) = 0 Then
+            If hUSBDevice = 0 Then
                 If Not myDebugBool Then
                     ' The timer is stopped before the modal box opens, so further ticks cannot
                     ' stack more boxes while it is shown.

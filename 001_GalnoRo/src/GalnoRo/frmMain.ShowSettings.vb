@@ -129,7 +129,7 @@ Partial Public Class frmMain
                 myNumericUpDownTextBox_ColorB.ForeColor = SystemColors.WindowText
             End If
 
-            Dim browns As New SolidBrush(Color.FromArgb(255, 128, 128, 128))
+            Dim greyBrush As New SolidBrush(Color.FromArgb(255, 128, 128, 128))
             ' Color.FromArgb throws if any stored component is outside 0 to 255. The Catch below
             ' reports it and leaves the previous preview image in place.
             Dim newBrush As New SolidBrush(Color.FromArgb(255, myRENSAZO.Software.LCDLEDDisplays.LED_ColorR, myRENSAZO.Software.LCDLEDDisplays.LED_ColorG, myRENSAZO.Software.LCDLEDDisplays.LED_ColorB))
@@ -140,14 +140,14 @@ Partial Public Class frmMain
             ' The preview follows the same LEDActive flag as the field colouring above. It shows
             ' flat grey (128, 128, 128) while the flag is set and the stored RGB colour otherwise.
             If myRENSAZO.Software.LCDLEDDisplays.LEDActive Then
-                surface.FillRegion(browns, rectPathRegion)
+                surface.FillRegion(greyBrush, rectPathRegion)
             Else
                 surface.FillRegion(newBrush, rectPathRegion)
             End If
             surface.Dispose()
             rectPathRegion.Dispose()
             newBrush.Dispose()
-            browns.Dispose()
+            greyBrush.Dispose()
             Dim previous As Image = PictureBox_LEDColor.BackgroundImage
             PictureBox_LEDColor.BackgroundImage = bm
             If previous IsNot Nothing Then previous.Dispose()
