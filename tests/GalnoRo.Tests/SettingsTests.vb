@@ -286,7 +286,7 @@ Public Class SettingsTests
                      s.Software.LogInterval, s.Software.LCDLEDDisplays.LED_ColorR, s.Software.LCDLEDDisplays.LED_ColorG, s.Software.LCDLEDDisplays.LCDBacklight})
         ' five buttons switched on, side by side from 35 + 32 (for the one switched off, hidden)
         AssertStrip(67, form.menuButton_capL, form.menuButton_temperature, form.menuButton_graphs, form.menuButton_fansettings,
-                    form.menuButton_settings, form.menuButton_temperaturesettings, form.menuButton_capR)
+                    form.menuButton_settings, form.menuButton_systeminfo, form.menuButton_capR)
         Assert.False(form.menuButton_fanrpm.Visible)
 
         ' Missing keys take their defaults; their four buttons start where the fixed strip does.
@@ -301,7 +301,7 @@ Public Class SettingsTests
         Assert.Equal(New Object() {200.0F, 50.0F, 140.0F, 4.0F, 104.0F, 50.0F, 10.0F, 1.0F, 25.0F, 255.0F, 100.0F},
                      {s.Fan(1).Alarm.Threshold, s.Fan(1).Alarm.Delay, s.Temperature(1).Alarm.Threshold, s.Temperature(1).Alarm.Delay, s.Fan(1).Regulation.Setpoint,
                       s.Fan(1).Regulation.SensorInput, s.Software.LogInterval, s.Software.Statistics, s.Software.LCDLEDDisplays.LED_ColorR, s.Software.LCDLEDDisplays.LED_ColorB, s.Software.LCDLEDDisplays.LCDContrast})
-        AssertStrip(100, form.menuButton_capL, form.menuButton_temperature, form.menuButton_fanrpm, form.menuButton_graphs, form.menuButton_temperaturesettings, form.menuButton_capR)
+        AssertStrip(100, form.menuButton_capL, form.menuButton_temperature, form.menuButton_fanrpm, form.menuButton_graphs, form.menuButton_systeminfo, form.menuButton_capR)
         Assert.False(form.menuButton_fansettings.Visible Or form.menuButton_settings.Visible)
 
         ' Without the file: the stand-alone defaults and the fixed strip.

@@ -82,7 +82,7 @@ Public Class WindowTests
                         Return form.InfoBoxmain.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray()
                     End Function
         Dim bios = lines(form.SysInfoButton_BIOS)
-        Assert.True(form.PanelTemperatureSettings.Visible)
+        Assert.True(form.PanelSystemInfo.Visible)
         Assert.Contains(" Win32 BIOS Information... ", bios)
         Assert.Contains("Manufacturer: Acme BIOS", bios)
         ' an array value gives a line per entry
@@ -104,7 +104,7 @@ Public Class WindowTests
         Assert.Contains("Manufacturer: ", bios)
         ' another menu button takes the panel's place
         MouseClick(form.menuButton_graphs)
-        Assert.False(form.PanelTemperatureSettings.Visible)
+        Assert.False(form.PanelSystemInfo.Visible)
     End Sub
 
     <Fact>

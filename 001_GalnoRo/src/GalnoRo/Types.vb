@@ -16,7 +16,7 @@ Public Enum menubuttonclasses
     menubutton_graphs = 3
     menubutton_fancontrolsettings = 4
     menubutton_settings = 5
-    menubutton_temperaturecontrolsettings = 6
+    menubutton_systeminfo = 6
 End Enum
 
 Public Enum SetModes

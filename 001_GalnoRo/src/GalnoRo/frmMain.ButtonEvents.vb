@@ -19,7 +19,7 @@ Partial Public Class frmMain
 	''' </summary>
 	Private Sub Buttons_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles minimizeButton.MouseUp, closeButton.MouseUp, helpButton.MouseUp,
 	menuButton_fanrpm.MouseUp, menuButton_graphs.MouseUp, menuButton_settings.MouseUp, menuButton_temperature.MouseUp,
-	menuButton_fansettings.MouseUp, menuButton_temperaturesettings.MouseUp, subMenuButton_F1.MouseUp, subMenuButton_F2.MouseUp,
+	menuButton_fansettings.MouseUp, menuButton_systeminfo.MouseUp, subMenuButton_F1.MouseUp, subMenuButton_F2.MouseUp,
 	subMenuButton_T1.MouseUp, subMenuButton_T2.MouseUp, subMenuButton_Reset.MouseUp, Button_FW_SetMode.MouseUp, SysInfoButton_VGA.MouseUp,
 	SysInfoButton_SC.MouseUp, SysInfoButton_OS.MouseUp, SysInfoButton_MB.MouseUp, SysInfoButton_BIOS.MouseUp, SysInfoButton_CPU.MouseUp
 
@@ -46,7 +46,7 @@ Partial Public Class frmMain
 	End Sub
 	Private Sub Buttons_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles minimizeButton.MouseEnter, closeButton.MouseEnter, helpButton.MouseEnter,
 	menuButton_fanrpm.MouseEnter, menuButton_graphs.MouseEnter, menuButton_settings.MouseEnter, menuButton_temperature.MouseEnter,
-	menuButton_fansettings.MouseEnter, menuButton_temperaturesettings.MouseEnter, subMenuButton_F1.MouseEnter, subMenuButton_F2.MouseEnter,
+	menuButton_fansettings.MouseEnter, menuButton_systeminfo.MouseEnter, subMenuButton_F1.MouseEnter, subMenuButton_F2.MouseEnter,
 	subMenuButton_T1.MouseEnter, subMenuButton_T2.MouseEnter, subMenuButton_Reset.MouseEnter, Button_FW_SetMode.MouseEnter, SysInfoButton_VGA.MouseEnter,
 	SysInfoButton_SC.MouseEnter, SysInfoButton_OS.MouseEnter, SysInfoButton_MB.MouseEnter, SysInfoButton_BIOS.MouseEnter, SysInfoButton_CPU.MouseEnter
 
@@ -75,7 +75,7 @@ Partial Public Class frmMain
 	''' </summary>
 	Private Sub Buttons_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles minimizeButton.MouseDown, closeButton.MouseDown, helpButton.MouseDown,
 	menuButton_fanrpm.MouseDown, menuButton_graphs.MouseDown, menuButton_settings.MouseDown, menuButton_temperature.MouseDown,
-	menuButton_fansettings.MouseDown, menuButton_temperaturesettings.MouseDown, subMenuButton_F1.MouseDown, subMenuButton_F2.MouseDown,
+	menuButton_fansettings.MouseDown, menuButton_systeminfo.MouseDown, subMenuButton_F1.MouseDown, subMenuButton_F2.MouseDown,
 	subMenuButton_T1.MouseDown, subMenuButton_T2.MouseDown, subMenuButton_Reset.MouseDown, Button_FW_SetMode.MouseDown, SysInfoButton_VGA.MouseDown,
 	SysInfoButton_SC.MouseDown, SysInfoButton_OS.MouseDown, SysInfoButton_MB.MouseDown, SysInfoButton_BIOS.MouseDown, SysInfoButton_CPU.MouseDown
 

@@ -253,7 +253,7 @@ Partial Public Class frmMain
         Next
     End Sub
 
-    Private Sub MenuButtons_MouseClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuButton_temperature.MouseClick, menuButton_fanrpm.MouseClick, menuButton_graphs.MouseClick, menuButton_settings.MouseClick, minimizeButton.MouseClick, closeButton.MouseClick, menuButton_temperaturesettings.MouseClick, menuButton_fansettings.MouseClick, helpButton.MouseClick, Button_FW_SetMode.Click, SysInfoButton_VGA.MouseClick, SysInfoButton_SC.MouseClick, SysInfoButton_OS.MouseClick, SysInfoButton_MB.MouseClick, SysInfoButton_BIOS.MouseClick, SysInfoButton_CPU.MouseClick, LabelExtreme.MouseClick, LabelSilent.MouseClick, LabelUser.MouseClick
+    Private Sub MenuButtons_MouseClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuButton_temperature.MouseClick, menuButton_fanrpm.MouseClick, menuButton_graphs.MouseClick, menuButton_settings.MouseClick, minimizeButton.MouseClick, closeButton.MouseClick, menuButton_systeminfo.MouseClick, menuButton_fansettings.MouseClick, helpButton.MouseClick, Button_FW_SetMode.Click, SysInfoButton_VGA.MouseClick, SysInfoButton_SC.MouseClick, SysInfoButton_OS.MouseClick, SysInfoButton_MB.MouseClick, SysInfoButton_BIOS.MouseClick, SysInfoButton_CPU.MouseClick, LabelExtreme.MouseClick, LabelSilent.MouseClick, LabelUser.MouseClick
         Try
             'make panels invisible
             If sender.name <> minimizeButton.Name And _
@@ -270,7 +270,7 @@ Partial Public Class frmMain
                 Me.PanelFanSettings.Visible = False
                 Me.PanelSettings.Visible = False
                 Me.PanelFWUpdate.Visible = False
-                Me.PanelTemperatureSettings.Visible = False
+                Me.PanelSystemInfo.Visible = False
             End If
 
             ' Senders are matched by Name through late binding, so every handled control needs a
@@ -308,11 +308,11 @@ Partial Public Class frmMain
                     Me.PanelSettings.Visible = True
                     myRENSAZO.Software.MenuButtonIndex = menubuttonclasses.menubutton_settings
 
-                Case menuButton_temperaturesettings.Name
+                Case menuButton_systeminfo.Name
                     ' make visible
-                    Me.PanelTemperatureSettings.Visible = True
+                    Me.PanelSystemInfo.Visible = True
                     'collect data
-                    myRENSAZO.Software.MenuButtonIndex = menubuttonclasses.menubutton_temperaturecontrolsettings
+                    myRENSAZO.Software.MenuButtonIndex = menubuttonclasses.menubutton_systeminfo
                     InfoBoxmain.Items.Clear()
                     InfoBoxmain.Items.Add("")
                     InfoBoxmain.Items.Add("Access system data via buttons on the left...")
@@ -324,7 +324,7 @@ Partial Public Class frmMain
                     ' the wait starts.
                     Timer1.Enabled = False
                     ' make visible
-                    Me.PanelTemperatureSettings.Visible = True
+                    Me.PanelSystemInfo.Visible = True
                     'write 'please wait....
                     InfoBoxmain.Items.Clear()
                     InfoBoxmain.Items.Add("Please wait...")
@@ -337,7 +337,7 @@ Partial Public Class frmMain
                 Case SysInfoButton_CPU.Name
                     Timer1.Enabled = False
                     'make visible
-                    Me.PanelTemperatureSettings.Visible = True
+                    Me.PanelSystemInfo.Visible = True
                     'write 'please wait....
                     InfoBoxmain.Items.Clear()
                     InfoBoxmain.Items.Add("Please wait...")
@@ -350,7 +350,7 @@ Partial Public Class frmMain
                 Case SysInfoButton_MB.Name
                     Timer1.Enabled = False
                     'make visible
-                    Me.PanelTemperatureSettings.Visible = True
+                    Me.PanelSystemInfo.Visible = True
                     'write 'please wait....
                     InfoBoxmain.Items.Clear()
                     InfoBoxmain.Items.Add("Please wait...")
@@ -363,7 +363,7 @@ Partial Public Class frmMain
                 Case SysInfoButton_OS.Name
                     Timer1.Enabled = False
                     'make visible
-                    Me.PanelTemperatureSettings.Visible = True
+                    Me.PanelSystemInfo.Visible = True
                     'write 'please wait....
                     InfoBoxmain.Items.Clear()
                     InfoBoxmain.Items.Add("Please wait...")
@@ -376,7 +376,7 @@ Partial Public Class frmMain
                 Case SysInfoButton_SC.Name
                     Timer1.Enabled = False
                     'make visible
-                    Me.PanelTemperatureSettings.Visible = True
+                    Me.PanelSystemInfo.Visible = True
                     'write 'please wait....
                     InfoBoxmain.Items.Clear()
                     InfoBoxmain.Items.Add("Please wait...")
@@ -389,7 +389,7 @@ Partial Public Class frmMain
                 Case SysInfoButton_VGA.Name
                     Timer1.Enabled = False
                     'make visible
-                    Me.PanelTemperatureSettings.Visible = True
+                    Me.PanelSystemInfo.Visible = True
                     'write 'please wait....
                     InfoBoxmain.Items.Clear()
                     InfoBoxmain.Items.Add("Please wait...")
@@ -432,7 +432,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub Buttons_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuButton_temperature.MouseLeave, menuButton_fanrpm.MouseLeave, menuButton_graphs.MouseLeave, menuButton_settings.MouseLeave, minimizeButton.MouseLeave, closeButton.MouseLeave, menuButton_temperaturesettings.MouseLeave, menuButton_fansettings.MouseLeave, subMenuButton_F1.MouseLeave, subMenuButton_F2.MouseLeave, helpButton.MouseLeave, subMenuButton_T2.MouseLeave, subMenuButton_T1.MouseLeave, Button_FW_SetMode.MouseLeave, SysInfoButton_VGA.MouseLeave, SysInfoButton_SC.MouseLeave, SysInfoButton_OS.MouseLeave, SysInfoButton_MB.MouseLeave, SysInfoButton_BIOS.MouseLeave, SysInfoButton_CPU.MouseLeave, subMenuButton_Reset.MouseLeave
+    Private Sub Buttons_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuButton_temperature.MouseLeave, menuButton_fanrpm.MouseLeave, menuButton_graphs.MouseLeave, menuButton_settings.MouseLeave, minimizeButton.MouseLeave, closeButton.MouseLeave, menuButton_systeminfo.MouseLeave, menuButton_fansettings.MouseLeave, subMenuButton_F1.MouseLeave, subMenuButton_F2.MouseLeave, helpButton.MouseLeave, subMenuButton_T2.MouseLeave, subMenuButton_T1.MouseLeave, Button_FW_SetMode.MouseLeave, SysInfoButton_VGA.MouseLeave, SysInfoButton_SC.MouseLeave, SysInfoButton_OS.MouseLeave, SysInfoButton_MB.MouseLeave, SysInfoButton_BIOS.MouseLeave, SysInfoButton_CPU.MouseLeave, subMenuButton_Reset.MouseLeave
         Try
             Select Case sender.name
                 Case subMenuButton_F1.Name, subMenuButton_F2.Name
@@ -450,7 +450,7 @@ Partial Public Class frmMain
                     TempButtonCollection(myRENSAZO.Software.TemperatureIndex).image = myGraphics.Buttons.Click
 
                 Case menuButton_temperature.Name, menuButton_fanrpm.Name, menuButton_graphs.Name, _
-                menuButton_fansettings.Name, menuButton_settings.Name, menuButton_temperaturesettings.Name
+                menuButton_fansettings.Name, menuButton_settings.Name, menuButton_systeminfo.Name
                     ' MenuButtonIndex is used directly as a 1-based Collection index, so its
                     ' values must run 1..6 in the order the buttons were added.
                     For k As Integer = 1 To 6

@@ -22,7 +22,7 @@ Partial Class frmMain
     Friend WithEvents myCheckBox_LCDUser As System.Windows.Forms.PictureBox
     Friend WithEvents myNumericUpDown_LogInterval As System.Windows.Forms.PictureBox
     Friend WithEvents myNumericUpDownTextBox_LogInterval As System.Windows.Forms.TextBox
-    Friend WithEvents PanelTemperatureSettings As System.Windows.Forms.Panel
+    Friend WithEvents PanelSystemInfo As System.Windows.Forms.Panel
     Friend WithEvents Panel22 As System.Windows.Forms.Panel
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents myNumericUpDown_Statistics As System.Windows.Forms.PictureBox

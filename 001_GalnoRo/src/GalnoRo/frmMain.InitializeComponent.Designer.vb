@@ -30,7 +30,7 @@ Partial Public Class frmMain
         Me.closeButton = New System.Windows.Forms.PictureBox()
         Me.minimizeButton_capL = New System.Windows.Forms.PictureBox()
         Me.closeButton_capR = New System.Windows.Forms.PictureBox()
-        Me.menuButton_temperaturesettings = New System.Windows.Forms.PictureBox()
+        Me.menuButton_systeminfo = New System.Windows.Forms.PictureBox()
         Me.menuButton_fansettings = New System.Windows.Forms.PictureBox()
         Me.myCheckBox_Fahrenheit = New System.Windows.Forms.PictureBox()
         Me.myCheckBoxLabel_Fahrenheit = New System.Windows.Forms.Label()
@@ -86,7 +86,7 @@ Partial Public Class frmMain
         Me.myCheckBox_LCDUser = New System.Windows.Forms.PictureBox()
         Me.myNumericUpDown_LogInterval = New System.Windows.Forms.PictureBox()
         Me.myNumericUpDownTextBox_LogInterval = New System.Windows.Forms.TextBox()
-        Me.PanelTemperatureSettings = New System.Windows.Forms.Panel()
+        Me.PanelSystemInfo = New System.Windows.Forms.Panel()
         Me.Panel22 = New System.Windows.Forms.Panel()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.myNumericUpDown_Statistics = New System.Windows.Forms.PictureBox()
@@ -1891,31 +1891,31 @@ Partial Public Class frmMain
         Me.subMenuButton_TempReset_RightCap.Name = "subMenuButton_TempReset_RightCap"
         Me.subMenuButton_TempReset_RightCap.Size = New System.Drawing.Size(6, 15)
         '
-        'PanelTemperatureSettings
+        'PanelSystemInfo
         '
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoBIOS_capL)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoButton_BIOS)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoBIOS_capR)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoCPU_capL)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoButton_CPU)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoCPU_capR)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoMB_capL)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoButton_MB)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoMB_capR)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoOS_capL)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoButton_OS)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoOS_capR)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoSC_capL)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoButton_SC)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoSC_capR)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoVGA_capL)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoButton_VGA)
-        Me.PanelTemperatureSettings.Controls.Add(Me.SysInfoVGA_capR)
-        Me.PanelTemperatureSettings.Controls.Add(Me.InfoBoxmain)
-        Me.PanelTemperatureSettings.Location = New System.Drawing.Point(9, 84)
-        Me.PanelTemperatureSettings.Name = "PanelTemperatureSettings"
-        Me.PanelTemperatureSettings.Size = New System.Drawing.Size(460, 260)
-        Me.PanelTemperatureSettings.ForeColor = System.Drawing.Color.White
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoBIOS_capL)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoButton_BIOS)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoBIOS_capR)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoCPU_capL)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoButton_CPU)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoCPU_capR)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoMB_capL)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoButton_MB)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoMB_capR)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoOS_capL)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoButton_OS)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoOS_capR)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoSC_capL)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoButton_SC)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoSC_capR)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoVGA_capL)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoButton_VGA)
+        Me.PanelSystemInfo.Controls.Add(Me.SysInfoVGA_capR)
+        Me.PanelSystemInfo.Controls.Add(Me.InfoBoxmain)
+        Me.PanelSystemInfo.Location = New System.Drawing.Point(9, 84)
+        Me.PanelSystemInfo.Name = "PanelSystemInfo"
+        Me.PanelSystemInfo.Size = New System.Drawing.Size(460, 260)
+        Me.PanelSystemInfo.ForeColor = System.Drawing.Color.White
         '
         'SysInfoBIOS_capL
         '
@@ -2144,11 +2144,11 @@ Partial Public Class frmMain
         Me.menuButton_settings.Name = "menuButton_settings"
         Me.menuButton_settings.Size = New System.Drawing.Size(65, 20)
         '
-        'menuButton_temperaturesettings
+        'menuButton_systeminfo
         '
-        Me.menuButton_temperaturesettings.Location = New System.Drawing.Point(362, 355)
-        Me.menuButton_temperaturesettings.Name = "menuButton_temperaturesettings"
-        Me.menuButton_temperaturesettings.Size = New System.Drawing.Size(65, 20)
+        Me.menuButton_systeminfo.Location = New System.Drawing.Point(362, 355)
+        Me.menuButton_systeminfo.Name = "menuButton_systeminfo"
+        Me.menuButton_systeminfo.Size = New System.Drawing.Size(65, 20)
         '
         'menuButton_capR
         '
@@ -2259,7 +2259,7 @@ Partial Public Class frmMain
         Me.Controls.Add(Me.PanelGraphs)
         Me.Controls.Add(Me.PanelSettings)
         Me.Controls.Add(Me.PanelFanSettings)
-        Me.Controls.Add(Me.PanelTemperatureSettings)
+        Me.Controls.Add(Me.PanelSystemInfo)
         Me.Controls.Add(Me.PanelFWUpdate)
         Me.Controls.Add(Me.minimizeButton_capL)
         Me.Controls.Add(Me.helpButton)
@@ -2272,7 +2272,7 @@ Partial Public Class frmMain
         Me.Controls.Add(Me.menuButton_graphs)
         Me.Controls.Add(Me.menuButton_fansettings)
         Me.Controls.Add(Me.menuButton_settings)
-        Me.Controls.Add(Me.menuButton_temperaturesettings)
+        Me.Controls.Add(Me.menuButton_systeminfo)
         Me.Controls.Add(Me.menuButton_capR)
         Me.Controls.Add(Me.LabelExtreme)
         Me.Controls.Add(Me.LabelSilent)

@@ -14,7 +14,7 @@ Partial Public Class frmMain
                     ' wide and 84 + 260 = 344 high, the area fits inside the 480 x 380 frame and
                     ' above the menu row at Y 355.
                     Case "PanelTemperature", "PanelFanRPM", "PanelGraphs", _
-                        "PanelSettings", "PanelFanSettings", "PanelTemperatureSettings", "PanelFWUpdate", _
+                        "PanelSettings", "PanelFanSettings", "PanelSystemInfo", "PanelFWUpdate", _
                         "InfoBox"
                         With ctrl
                             .BackColor = Color.Transparent
@@ -278,7 +278,7 @@ Partial Public Class frmMain
 
                 ' The fixed layout shifts the start by 33 + 32 = 65, from 35 to 100. This matches
                 ' the shift the other branch applies for two hidden buttons. The fixed layout
-                ' places no FanRPM or TemperatureSetup button.
+                ' places no FanRPM or SystemInfo button.
                 _Location.X += 33
                 _Location.X += 32
                 With Me.menuButton_capL
@@ -418,12 +418,12 @@ Partial Public Class frmMain
                 Else
                     Me.menuButton_settings.Hide()
                 End If
-                ' The SystemInfoButton key decides the menuButton_temperaturesettings button.
+                ' The SystemInfoButton key decides the menuButton_systeminfo button.
                 If 0 = objIniFile.GetInteger("MainButtons", "SystemInfoButton", 1) Then
-                    Me.menuButton_temperaturesettings.Hide()
+                    Me.menuButton_systeminfo.Hide()
                 Else
-                    With Me.menuButton_temperaturesettings
-                        .BackgroundImage = myGraphics.MenuButtons.TemperatureSetup
+                    With Me.menuButton_systeminfo
+                        .BackgroundImage = myGraphics.MenuButtons.SystemInfo
 
                         .Location = _Location
                         _Location.X += .Width - 1

@@ -53,14 +53,12 @@ Partial Public Class frmMain
                 .MenuButtons.Hover = My.Resources.Night_MenuButton_Hover
                 .MenuButtons.Click = My.Resources.Night_MenuButton_Click
                 ' The dashboard image is assigned to MenuButtons.Temperature, the fan-control
-                ' image to FanSetup, the system-info image to TemperatureSetup and the settings
-                ' image to SoftwareSetup. The resource name and the property name do not match
-                ' here.
+                ' image to FanSetup and the settings image to SoftwareSetup.
                 .MenuButtons.Temperature = My.Resources.Night_MenuButton_Dashboard
                 .MenuButtons.FanRPM = My.Resources.Night_MenuButton_FanRPM
                 .MenuButtons.Graphs = My.Resources.Night_MenuButton_Graphs
                 .MenuButtons.FanSetup = My.Resources.Night_MenuButton_Fan_Control
-                .MenuButtons.TemperatureSetup = My.Resources.Night_MenuButton_SystemInfo
+                .MenuButtons.SystemInfo = My.Resources.Night_MenuButton_SystemInfo
                 .MenuButtons.SoftwareSetup = My.Resources.Night_MenuButton_Settings
 
                 .CheckBox.CheckBox = My.Resources.Night_Checkbox
@@ -245,7 +243,7 @@ Partial Public Class frmMain
                 .MenuButtons.FanRPM = My.Resources.Ocean_MenuButton_FanRPM
                 .MenuButtons.Graphs = My.Resources.Ocean_MenuButton_Graphs
                 .MenuButtons.FanSetup = My.Resources.Ocean_SysInfoButton_Fan_Control
-                .MenuButtons.TemperatureSetup = My.Resources.Ocean_MenuButton_SystemInfo
+                .MenuButtons.SystemInfo = My.Resources.Ocean_MenuButton_SystemInfo
                 .MenuButtons.SoftwareSetup = My.Resources.Ocean_MenuButton_Settings
 
                 .CheckBox.CheckBox = My.Resources.Ocean_Checkbox

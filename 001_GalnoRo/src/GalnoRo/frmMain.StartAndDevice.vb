@@ -103,7 +103,7 @@ Partial Public Class frmMain
             MenuButtonCollection.Add(menuButton_graphs)
             MenuButtonCollection.Add(menuButton_fansettings)
             MenuButtonCollection.Add(menuButton_settings)
-            MenuButtonCollection.Add(menuButton_temperaturesettings)
+            MenuButtonCollection.Add(menuButton_systeminfo)
 
             FanButtonCollection.Add(subMenuButton_F1)
             FanButtonCollection.Add(subMenuButton_F2)

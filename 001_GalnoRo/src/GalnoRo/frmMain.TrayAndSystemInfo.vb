@@ -207,7 +207,7 @@ Partial Public Class frmMain
                 frmMain.PanelFanRPM.Hide()
                 frmMain.PanelGraphs.Hide()
                 frmMain.PanelFanSettings.Hide()
-                frmMain.PanelTemperatureSettings.Hide()
+                frmMain.PanelSystemInfo.Hide()
                 frmMain.PanelSettings.Hide()
                 frmMain.PanelFWUpdate.Show()
             End If

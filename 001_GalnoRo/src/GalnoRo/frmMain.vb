@@ -41,7 +41,7 @@ Partial Public Class frmMain
     Friend WithEvents closeButton As System.Windows.Forms.PictureBox
     Friend WithEvents minimizeButton_capL As System.Windows.Forms.PictureBox
     Friend WithEvents closeButton_capR As System.Windows.Forms.PictureBox
-    Friend WithEvents menuButton_temperaturesettings As System.Windows.Forms.PictureBox
+    Friend WithEvents menuButton_systeminfo As System.Windows.Forms.PictureBox
     Friend WithEvents menuButton_fansettings As System.Windows.Forms.PictureBox
     ''' <summary>
     ''' A PictureBox has no Checked property, so the on or off state of each myCheckBox is not kept

@@ -58,7 +58,7 @@ Public Structure mySkinMenuButtons
     Public FanRPM As Image
     Public Graphs As Image
     Public FanSetup As Image
-    Public TemperatureSetup As Image
+    Public SystemInfo As Image
     Public SoftwareSetup As Image
 End Structure
 
