@@ -317,15 +317,15 @@ Partial Public Class frmMain
                 myFont.Dispose()
 
                 Dim myhIcon As IntPtr = mybmp.GetHicon
-                Dim Systray0_BMP As Icon = Icon.FromHandle(myhIcon)
-                SystrayIcons(1).Icon = Systray0_BMP
+                Dim Systray0_Icon As Icon = Icon.FromHandle(myhIcon)
+                SystrayIcons(1).Icon = Systray0_Icon
                 ' Icon.FromHandle does not take ownership of the handle made by GetHicon, so it
                 ' has to be released through DestroyIcon, or every refresh leaves one icon handle
                 ' behind.
-                DestroyIcon(Systray0_BMP.Handle)
+                DestroyIcon(Systray0_Icon.Handle)
                 mybmp.Dispose()
                 myGR.Dispose()
-                Systray0_BMP.Dispose()
+                Systray0_Icon.Dispose()
             End If
             myBrush.Dispose()
             myPen.Dispose()
