@@ -22,14 +22,14 @@ Module MyApplication
     Public TxData As New Core.Connection.TxDataStruct(0)
     Public Log As Core.Log
     Public MainTimer As New System.Windows.Threading.DispatcherTimer
-    Private Enum AppicationState As Byte
+    Private Enum ApplicationState As Byte
         Connect
         LoadSetting
         LoadProfile
         SearchSkins
         NormalOperation
     End Enum
-    Private AppState As AppicationState
+    Private AppState As ApplicationState
     Public NextTimeNotify As DateTime
     Public NotifyHandler As New Core.NotifyMgmt
     Public TempUnit As CelciusFahrenheit
@@ -92,7 +92,7 @@ Module MyApplication
     Private Sub MainLoop()
         Dim sAppName As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Name
         Select Case AppState
-            Case AppicationState.Connect
+            Case ApplicationState.Connect
                 If Connected = False Then
                     Debug.Print("Connecting to USB device")
                     Connect()
@@ -101,11 +101,11 @@ Module MyApplication
                     ' Readings only start updating after a device is connected.
                     Updater.StartTimer()
                     Updater.UpdateTimer.Start()
-                    AppState = AppicationState.LoadSetting
+                    AppState = ApplicationState.LoadSetting
                 End If
-            Case AppicationState.LoadSetting
+            Case ApplicationState.LoadSetting
                 ' The state is advanced first, so this setup block runs exactly once.
-                AppState = AppicationState.NormalOperation
+                AppState = ApplicationState.NormalOperation
                 hFrame.ContentFrame.Navigate(hDashboard)
                 If AppSettings.AppSettings.IsRunMinimized = True Then
                     hFrame.WindowState = WindowState.Minimized
@@ -128,7 +128,7 @@ Module MyApplication
                     Log = New Core.Log(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & Path.DirectorySeparatorChar & sAppName, "LOG")
                 End If
                 Debug.Print("Fan Type is: " & Application.Current.TryFindResource("FanType"))
-            Case AppicationState.NormalOperation
+            Case ApplicationState.NormalOperation
                 With AppSettings
                     ' A pump reading of zero counts as a lost connection. Because the main loop
                     ' ticks every second, one notification is queued per second for as long as the
