@@ -268,7 +268,7 @@ Namespace RENSAZO.UI
          MyApplication.SendProfileData()
       End Sub
 
-      Public Sub Reset2DefualtProfile_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles Reset2DefualtProfile.Click
+      Public Sub ResetToDefaultProfile_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ResetToDefaultProfile.Click
          localProfile.Name = New ProfileObj(localProfile.DefaultName, 5).Name
          localProfile.ControlPoints = New ProfileObj(localProfile.DefaultName, 5).ControlPoints
          fanControlObj.SaveProfile = localProfile
