@@ -258,7 +258,7 @@ Module MyApplication
         Dim ControlPointList As ArrayList = AppSettings.ProfileSettings.Profile.ControlPoints
         Dim ProfileLoop As Byte = 0
         WriteProfile = True
-        Profile.Cmd = &H11 '17 
+        Profile.Cmd = Core.Connection.TXCMD.PROFILE
         ' Control points fill the set-point slots in list order, with the first point going to
         ' slot 0. ProfileLoop is a Byte, so more than 256 points would overflow it.
         For Each ControlPoint As Core.ControlPoint In ControlPointList
