@@ -254,7 +254,7 @@ Module MyApplication
     ''' one thread per device. Each thread opens, writes and closes its own connection.
     ''' </summary>
     Public Sub SendProfileData()
-        Dim Profile As New Core.Connection.TxDataStruct(CByte(0))
+        Dim Profile As New Core.Connection.TxDataStruct(0)
         Dim ControlPointList As ArrayList = AppSettings.ProfileSettings.Profile.ControlPoints
         Dim ProfileLoop As Byte = 0
         WriteProfile = True
