@@ -270,8 +270,8 @@ Module MyApplication
         ' curve.
         Dim TXThreads As New List(Of Thread)
         For i As Integer = 0 To NumOfConn - 1
-            Dim ProgressThread As New ProfileTXObj(i, Profile)
-            Dim TXThread As New Thread(AddressOf ProgressThread.SendProfileHelper)
+            Dim ProfileSender As New ProfileTXObj(i, Profile)
+            Dim TXThread As New Thread(AddressOf ProfileSender.SendProfileHelper)
             TXThread.Start()
             TXThreads.Add(TXThread)
         Next
