@@ -295,10 +295,10 @@ Module MyApplication
         System.Windows.Data.BindingOperations.SetBinding(hDashboard.CircularGaugePumpSpeedValue, DevExpress.Xpf.Gauges.ValueIndicatorBase.ValueProperty, PumpSpeedBinding)
 
 
-        Dim FahrenheitBinding As New System.Windows.Data.Binding("LiquidTemp")
-        FahrenheitBinding.Source = Updater
-        FahrenheitBinding.Mode = BindingMode.OneWay
-        hDashboard.TemperatureOut.SetBinding(ContentControl.ContentProperty, FahrenheitBinding)
+        Dim LiquidTempBinding As New System.Windows.Data.Binding("LiquidTemp")
+        LiquidTempBinding.Source = Updater
+        LiquidTempBinding.Mode = BindingMode.OneWay
+        hDashboard.TemperatureOut.SetBinding(ContentControl.ContentProperty, LiquidTempBinding)
 
         Dim LiquidTemperatureBarBinding As New System.Windows.Data.Binding("LiquidTemp")
         LiquidTemperatureBarBinding.Source = Updater
