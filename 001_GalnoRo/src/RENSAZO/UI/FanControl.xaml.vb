@@ -99,8 +99,7 @@ Namespace RENSAZO.UI
       End Sub
 
       Private Sub TestFanSpeed_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles TestFanSpeed.Click
-         Dim pageContent As New FanControlPopup()
-         popUpFrame = New PopupWindow(pageContent)
+         popUpFrame = New PopupWindow(New FanControlPopup())
 
          popUpFrame.Owner = MyApplication.hFrame
          ' Change to manual mode

@@ -32,8 +32,7 @@ Public Class LightControl
     End Sub
 
     Public Sub OpenColorPopup() Handles HighTempColorDisplay.Click
-        Dim ColorPopupWindow As New ColorPopup
-        popupFrame = New PopupWindow(ColorPopupWindow)
+        popupFrame = New PopupWindow(New ColorPopup)
 
         popupFrame.Owner = RENSAZO.ZENMEVO.MyApplication.hFrame
 
@@ -44,8 +43,7 @@ Public Class LightControl
     End Sub
 
     Public Sub OpenColorPopupFade() Handles FadeColorDisplay.Click
-        Dim ColorPopupWindow As New ColorPopupFade
-        popupFrame = New PopupWindow(ColorPopupWindow)
+        popupFrame = New PopupWindow(New ColorPopupFade)
 
         popupFrame.Owner = RENSAZO.ZENMEVO.MyApplication.hFrame
 
