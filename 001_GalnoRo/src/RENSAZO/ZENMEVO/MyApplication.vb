@@ -218,7 +218,7 @@ Module MyApplication
                 ConnInfo(NumOfConnected) = Nothing
                 ' A return value of 0 from DeviceInfo is treated as success. Any other value
                 ' leaves that device unconnected.
-                If Conn.DeviceInfo(Conn.CorrectDevNum(NumOfConnected), ConnInfo(NumOfConnected)) = 0 Then
+                If Conn.DeviceInfo(Conn.CorrectDevNum(NumOfConnected), ConnInfo(NumOfConnected)) = Core.Connection.SI_SUCCESS Then
                     Debug.Print("Connecting to: " & ConnInfo(NumOfConnected).DeviceName)
                     Connected = True
                 Else
@@ -227,7 +227,7 @@ Module MyApplication
             Case Is > 1
                 For i = 0 To NumOfConn - 1
                     ConnInfo(i) = Nothing
-                    If Conn.DeviceInfo(Conn.CorrectDevNum(i), ConnInfo(i)) = 0 Then
+                    If Conn.DeviceInfo(Conn.CorrectDevNum(i), ConnInfo(i)) = Core.Connection.SI_SUCCESS Then
                         Debug.Print("(" & i & ") Connecting to: " & ConnInfo(i).DeviceName)
                         ' Connected becomes True if at least one device succeeds, even when the
                         ' others fail.
