@@ -31,7 +31,7 @@ Partial Public Class GraphPage
 
         Chart = GraphChart
         myDiagram = CType(Chart.Diagram, XYDiagram2D)
-        myDiagram.AxisX = GraphTimeRange
+        myDiagram.AxisX = GraphTimeAxis
         range = myDiagram.AxisX.Range
         range.SetMinMaxValues(Now, Now.AddMinutes(settings.StatisticTime))
         ' Spacing scales with the window, e.g. StatisticTime 5 gives 50.
