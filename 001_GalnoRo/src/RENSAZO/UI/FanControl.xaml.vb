@@ -65,7 +65,7 @@ Namespace RENSAZO.UI
          localProfile = localProfileMgmt.Profile
       End Sub
 
-      Private Sub CreateSerie()
+      Private Sub CreateSeries()
          ' The profile is re-read from the application settings, so the chart reflects the latest
          ' saved manager, not the one cached at construction.
          UpdateProfile()
@@ -90,7 +90,7 @@ Namespace RENSAZO.UI
 
       Sub UpdateDiagram()
          Diagram.BeginInit()
-         CreateSerie()
+         CreateSeries()
          Diagram.EndInit()
       End Sub
 
