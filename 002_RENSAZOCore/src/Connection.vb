@@ -1,6 +1,6 @@
 Public Class Connection
 
-#Region "USB Declerations"
+#Region "USB Declarations"
 
     Private Declare Function SI_GetNumDevices Lib "SiUSBXp.dll" (ByRef lpdwNumDevices As UInt32) As Integer
     Private Declare Function SI_GetProductString Lib "SiUSBXp.dll" (ByVal dwDeviceNum As UInt32, ByVal lpvDeviceString As System.Text.StringBuilder, ByVal dwFlags As UInt32) As Integer
@@ -130,7 +130,7 @@ Public Class Connection
         End Get
     End Property
 
-    Public ReadOnly Property orTxBuffer() As Byte
+    Public ReadOnly Property prTxBuffer() As Byte
         Get
             Return TxBuffer(0)
         End Get
@@ -268,7 +268,7 @@ Public Class Connection
 
     Public Sub RXDataWait(ByVal Device As DevConStruct)
         Try
-            Dim deviceQueue, queueSatus As UInt32
+            Dim deviceQueue, queueStatus As UInt32
             Dim counter As UInt32
 
             counter = 0
@@ -276,7 +276,7 @@ Public Class Connection
             ' Polls up to 10 times, 50 ms apart, so it waits about 500 ms at most; it stops at the
             ' first queued byte or the first failed check and reports neither outcome.
             While (deviceQueue <= 0 And counter < 10)
-                If Not SI_CheckRXQueue(Device.hUSBDev, deviceQueue, queueSatus) = SI_SUCCESS Then
+                If Not SI_CheckRXQueue(Device.hUSBDev, deviceQueue, queueStatus) = SI_SUCCESS Then
                     Exit While
                 End If
                 If deviceQueue <= 0 Then System.Threading.Thread.Sleep(50)
