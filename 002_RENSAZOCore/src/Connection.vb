@@ -213,14 +213,14 @@ Public Class Connection
         Debug.Print(String.Concat(str))
     End Sub
 
-    Public Sub Connect2USB(ByRef Device As DevConStruct, ByRef Write As Boolean)
+    Public Sub Connect2USB(ByRef Device As DevConStruct, ByRef Opened As Boolean)
 
         Try
 
-            ' Connected is set before SI_Open and cleared again on failure; Write comes back True
+            ' Connected is set before SI_Open and cleared again on failure; Opened comes back True
             ' only when this call opened the device.
             If Device.Connected Then
-                Write = False
+                Opened = False
                 Debug.Print("Device is already connected")
                 Exit Sub
             Else
@@ -234,12 +234,12 @@ Public Class Connection
             errStatus = SI_Open(Device.DeviceNumber, Device.hUSBDev)
             Debug.Print("Connect2USB: Status is :" & errStatus)
             If errStatus = SI_SUCCESS Then
-                Write = True
+                Opened = True
                 ' Read and write timeouts of 1000 ms; the call takes no handle, so it is not tied
                 ' to this device, and its status is not checked.
                 errStatus = SI_SetTimeouts(1000, 1000)
             Else
-                Write = False
+                Opened = False
                 Device.Connected = False
             End If
 
