@@ -275,7 +275,7 @@ Public Class Connection
             deviceQueue = 0
             ' Polls up to 10 times, 50 ms apart, so it waits about 500 ms at most; it stops at the
             ' first queued byte or the first failed check and reports neither outcome.
-            While (deviceQueue <= 0 And counter < 10)
+            While (deviceQueue <= 0 And counter < MaxRXQueueWait)
                 If Not SI_CheckRXQueue(Device.hUSBDev, deviceQueue, queueStatus) = SI_SUCCESS Then
                     Exit While
                 End If
@@ -365,9 +365,8 @@ Public Class Connection
 
         Public Sub New(ByVal defaultProfile As Integer)
 
-            ' SI_FAILED is 16, the same value as TXCMD.RUNTIME, so a struct left at its default
-            ' command is sent as a colour frame.
-            Cmd = SI_FAILED
+            ' A struct left at its default command is sent as a colour frame.
+            Cmd = TXCMD.RUNTIME
             RedLED = 255
             GreenLED = 128
             BlueLED = 255
@@ -477,7 +476,7 @@ Public Class Connection
 
             ' A short write is logged the same way as a failed one, and neither is reported to the
             ' caller.
-            If CShort(devStatus) <> SI_SUCCESS Or W_NumBytesWritten <> W_NumBytesAvail Then
+            If devStatus <> SI_SUCCESS Or W_NumBytesWritten <> W_NumBytesAvail Then
                 Debug.Print("WriteUSB (error): Stutus code: " & devStatus & " - Bytes Written: " & W_NumBytesWritten & " Expected: " & W_NumBytesAvail)
             End If
         Catch ex As Exception
@@ -518,9 +517,8 @@ Public Class Connection
             ' A partial read counts as a failure: nothing is parsed and no event is raised.
             If devStatus = SI_SUCCESS And NumBytesTotal = W_NumBytesAvail Then
 
-                ' Byte 11 selects the reply layout, using the same values as TXCMD.RUNTIME (16)
-                ' and TXCMD.OVERRIDE (18).
-                If (RxBuffer(11) = 16) Then
+                ' Byte 11 selects the reply layout: the command the reply answers.
+                If (RxBuffer(11) = TXCMD.RUNTIME) Then
                     '// Check Runtime response
                     RxData.FanRPM = RxBuffer(0) * 256 + RxBuffer(1)
                     RxData.PumpRPM = RxBuffer(8) * 256 + RxBuffer(9)
@@ -537,7 +535,7 @@ Public Class Connection
 
                     CurrentConnection.FWUptime = RxBuffer(13)
 
-                ElseIf (RxBuffer(11) = 18) Then
+                ElseIf (RxBuffer(11) = TXCMD.OVERRIDE) Then
 
                     '// Check Fan Speed Overide response
                     RxData.FanRPM = RxBuffer(0) * 256 + RxBuffer(1)
