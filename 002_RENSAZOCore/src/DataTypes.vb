@@ -198,12 +198,10 @@ Path.DirectorySeparatorChar & "Debug"
     ''' </summary>
     Private Function GetLanguageName(ByVal languageCode As String)
         Dim a As Array
-        Dim name As String
 
         Dim lang As New System.Globalization.CultureInfo(languageCode)
         a = lang.EnglishName.Split(New Char() {" "c})
-        name = a(0)
-        Return name
+        Return a(0)
     End Function
 
     ''' <summary>

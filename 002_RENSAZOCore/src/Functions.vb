@@ -10,11 +10,7 @@ Public Module Functions
     ''' <remarks>standard conversion F = 1.8*C + 32</remarks>
     Public Function Celsius2Fahrenheit(ByVal celsius As Single) As Single
         Try
-            Dim fahrenheit As Single
-
-            fahrenheit = celsius * 1.8 + 32
-
-            Return fahrenheit
+            Return celsius * 1.8 + 32
         Catch ex As Exception
             Debug.Print("Celcius2Fahrenheit error: Failed to convert value: " & celsius)
             Return 0.0
@@ -32,11 +28,7 @@ Public Module Functions
         Const FiveOverNine As Double = 5 / 9 'Gives a little better accuracy
 
         Try
-            Dim celcius As Single
-
-            celcius = (fahrenheit - 32) * FiveOverNine
-
-            Return celcius
+            Return (fahrenheit - 32) * FiveOverNine
         Catch ex As Exception
             Debug.Print("Fahrenheit2Celsius error: Faild to convert value: " & fahrenheit)
             Return 0.0
@@ -51,8 +43,6 @@ Public Module Functions
     ''' <returns>PPR (pumpRPM) value</returns>
     ''' <remarks></remarks>
     Public Function Percent2RPM(ByVal percent As Byte) As Integer
-        Dim tempValue As Integer = 0
-        tempValue = percent * 25
-        Return tempValue
+        Return percent * 25
     End Function
 End Module

@@ -47,7 +47,7 @@ Public Class Log
             Exit Sub
         Else
             File = My.Computer.FileSystem.OpenTextFileWriter(Path, True)
-            File.WriteLine(Date.Now & vbTab & vbTab & data.WaterTemp & vbTab & vbTab & CInt(data.FanRPM) & vbTab & vbTab & CInt(data.PumpRPM))
+            File.WriteLine(Date.Now & vbTab & vbTab & data.WaterTemp & vbTab & vbTab & data.FanRPM & vbTab & vbTab & data.PumpRPM)
             OldTime = Date.Now
             File.Close()
         End If
