@@ -124,7 +124,7 @@ Public Class Language
     ''' fills LanguageFullName.
     ''' </summary>
     Public Sub New()
-        Search4Langauges()
+        Search4Languages()
         NumberOfLanguages = ListOfLanguage.Count
         DefaultLanguage = System.Threading.Thread.CurrentThread.CurrentCulture.Name
         SystemCulture = System.Threading.Thread.CurrentThread.CurrentCulture.Name
@@ -151,7 +151,7 @@ Public Class Language
         End Set
     End Property
 
-    Public Sub Search4Langauges()
+    Public Sub Search4Languages()
         ListOfLanguage = New ArrayList
         ListOfNames = New ArrayList
         Dim langPath As String
@@ -228,7 +228,7 @@ Public Class SharedData
     Public SkinSettings As Skin
     Public LanguageSettings As Language
 
-    ReadOnly Property IsPressent()
+    ReadOnly Property IsPresent()
         Get
             Return IsAvailable
         End Get

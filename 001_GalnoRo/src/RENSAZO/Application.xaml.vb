@@ -30,7 +30,7 @@ Partial Public Class Application
     Public Sub PreLoadEvent() Handles Me.Startup
         Debug.Print("Initializing (Preload)")
 
-        If data.IsPressent = True Then 'Checks if the file is present then uses it
+        If data.IsPresent = True Then 'Checks if the file is present then uses it
             Try
                 data.LoadSettings()
             Catch ex As LCSException
