@@ -60,7 +60,7 @@ Public Class Skin
         MyDefaultSkin = "Black"
     End Sub
 
-    Property DefualtSkin() As String
+    Property DefaultSkin() As String
         Get
             Return MyDefaultSkin
         End Get
@@ -98,9 +98,9 @@ Public Class Skin
     ''' </summary>
     Public Sub CheckDefaultSkin()
         For Each s As String In ListofSkins
-            If DefualtSkin = s Then Exit Sub
+            If DefaultSkin = s Then Exit Sub
         Next
-        DefualtSkin = ListofSkins.Item(0)
+        DefaultSkin = ListofSkins.Item(0)
     End Sub
 
 End Class

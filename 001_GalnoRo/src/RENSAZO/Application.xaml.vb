@@ -73,13 +73,13 @@ Partial Public Class Application
 #End Region
 
 
-        If data.SkinSettings.ListofSkins.Contains(data.SkinSettings.DefualtSkin) Then
+        If data.SkinSettings.ListofSkins.Contains(data.SkinSettings.DefaultSkin) Then
             ApplySkin()
         Else
             ' Falls back to the first listed skin when the saved name is not among the available
             ' skins.
             If data.SkinSettings.NumberOfSkins <> 0 Then 'Used If the user used a premade default file with a wrong skin name.
-                data.SkinSettings.DefualtSkin = data.SkinSettings.ListofSkins(0)
+                data.SkinSettings.DefaultSkin = data.SkinSettings.ListofSkins(0)
                 ApplySkin()
             Else
                 MsgBox(System.Windows.Application.Current.TryFindResource("sNoSkinFound"), MsgBoxStyle.Critical)
@@ -97,7 +97,7 @@ Partial Public Class Application
         For Each name As String In data.LanguageSettings.ListOfNames
             Debug.Print("Languages: " & name)
         Next
-        Debug.Print("Selected Skin: " & data.SkinSettings.DefualtSkin)
+        Debug.Print("Selected Skin: " & data.SkinSettings.DefaultSkin)
         For Each sSkin As String In data.SkinSettings.ListofSkins
             Debug.Print("Skins: " & sSkin)
         Next
@@ -110,7 +110,7 @@ Partial Public Class Application
     Private Sub ApplySkin()
         ' Clearing drops every merged dictionary, so MyRes is merged again after the skin loads.
         Application.Current.Resources.Clear()
-        Application.Current.Resources.Source = New Uri("pack://application:,,,/" & data.SkinSettings.DefualtSkin & ";Component/Skin.xaml")
+        Application.Current.Resources.Source = New Uri("pack://application:,,,/" & data.SkinSettings.DefaultSkin & ";Component/Skin.xaml")
         Application.Current.Resources.MergedDictionaries.Add(MyRes)
     End Sub
 

@@ -26,7 +26,7 @@ Partial Public Class Settings : Inherits System.Windows.Controls.Page
 
         SkinSelectBox.ItemsSource = Skins
         With ZENMEVO.MyApplication.AppSettings.AppSettings
-            SkinSelectBox.SelectedItem = ZENMEVO.MyApplication.AppSettings.SkinSettings.DefualtSkin
+            SkinSelectBox.SelectedItem = ZENMEVO.MyApplication.AppSettings.SkinSettings.DefaultSkin
             FahrenheitCheckBox.IsChecked = .IsFahrenheit
             MinimizedCheckBox.IsChecked = .IsRunMinimized
             AutostartCheckBox.IsChecked = .IsRunAtStartup
@@ -51,7 +51,7 @@ Partial Public Class Settings : Inherits System.Windows.Controls.Page
     ''' </summary>
     Private Sub SettingChanged() Handles SkinSelectBox.SelectionChanged, FahrenheitCheckBox.Click, MinimizedCheckBox.Click, AutostartCheckBox.Click, PWMCheckBox.Click, LogCheckBox.Click, LogSlider.ValueChanged, StatisticsSlider.ValueChanged, LiquidTempNotifyCheckBox.Click, LiquidTempNotifySlider.ValueChanged, LiquidTempNotifyToleranceSlider.ValueChanged, FanSpeedNotifyCheckBox.Click, FanSpeedNotifySlider.ValueChanged, FanSpeedNotifyToleranceSlider.ValueChanged
         If Not IsLoaded Then Exit Sub
-        ZENMEVO.MyApplication.AppSettings.SkinSettings.DefualtSkin = SkinSelectBox.SelectedItem
+        ZENMEVO.MyApplication.AppSettings.SkinSettings.DefaultSkin = SkinSelectBox.SelectedItem
         With ZENMEVO.MyApplication.AppSettings.AppSettings
             .IsFahrenheit = FahrenheitCheckBox.IsChecked
             .IsRunMinimized = MinimizedCheckBox.IsChecked
