@@ -146,13 +146,13 @@ Public Class Data
 
     Public Sub SaveSettings(ByVal obj As Settings, ByVal fileName As String)
         'create serial object to save objects to binary file
-        Dim serailObj As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+        Dim serialObj As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
 
         Try
             Using streamWriter As Stream = New FileStream(fileName, FileMode.Create, FileAccess.Write, FileShare.None)
                 'Save information
 
-                serailObj.Serialize(streamWriter, obj)
+                serialObj.Serialize(streamWriter, obj)
             End Using
         Catch ex As Exception
             Debug.Print("SaveSettings (error): Has thrown an exception! " & ex.Message)
@@ -162,7 +162,7 @@ Public Class Data
 
     Public Sub LoadSettings(ByRef obj As Settings, ByVal fileName As String)
         'create serial object to load objects from binary file
-        Dim serailObj As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+        Dim serialObj As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
         Dim ex As Exception
 
         Try
@@ -170,7 +170,7 @@ Public Class Data
 
 
                 'Load information
-                obj = CType(serailObj.Deserialize(streamReader), Settings)
+                obj = CType(serialObj.Deserialize(streamReader), Settings)
             End Using
         Catch ex
         End Try

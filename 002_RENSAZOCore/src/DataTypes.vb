@@ -187,9 +187,9 @@ Path.DirectorySeparatorChar & "Debug"
     ''' lookup culture.
     ''' </summary>
     Public Sub ChangeLanguage()
-        Dim newThread As New System.Globalization.CultureInfo(MyDefaultLanguage)
-        System.Threading.Thread.CurrentThread.CurrentCulture = newThread
-        System.Threading.Thread.CurrentThread.CurrentUICulture = newThread
+        Dim newCulture As New System.Globalization.CultureInfo(MyDefaultLanguage)
+        System.Threading.Thread.CurrentThread.CurrentCulture = newCulture
+        System.Threading.Thread.CurrentThread.CurrentUICulture = newCulture
     End Sub
 
     ''' <summary>

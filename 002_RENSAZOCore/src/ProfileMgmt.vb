@@ -321,7 +321,7 @@ Public Class ProfileMgmt
     ''' ControlPoints, are compared.
     ''' </summary>
     Private Sub Sort(ByVal profileType As ProfileType)
-        Dim curentFanSpeed As Byte
+        Dim currentFanSpeed As Byte
         Dim currentTemperature As Byte
         Dim Data() As Profile.FanControlPoint = Profiles(profileType).Data
         For currentPoint As Byte = 0 To Profile.ControlPoints - 1 'For every point in the control
@@ -330,11 +330,11 @@ Public Class ProfileMgmt
                     If Data(targetPoint).Temperature <> 0 Then
                         If Data(currentPoint).Temperature > Data(targetPoint).Temperature Then 'As soon as it finds a value that is larger than my base point, swap the values
                             currentTemperature = Data(currentPoint).Temperature
-                            curentFanSpeed = Data(currentPoint).FanSpeed
+                            currentFanSpeed = Data(currentPoint).FanSpeed
                             Data(currentPoint).Temperature = Data(targetPoint).Temperature
                             Data(targetPoint).Temperature = currentTemperature
                             Data(currentPoint).FanSpeed = Data(targetPoint).FanSpeed
-                            Data(targetPoint).FanSpeed = curentFanSpeed
+                            Data(targetPoint).FanSpeed = currentFanSpeed
                         End If
                     Else
                         Exit For
@@ -369,7 +369,7 @@ Public Class ProfileMgmt
     ''' </summary>
     Public Sub RemovePoint(ByVal profileType As ProfileType, ByVal index As Byte)
         Dim data() As Profile.FanControlPoint = Profiles(profileType).Data
-        Dim pos1 As Byte = Profile.ControlPoints 'Last position
+        Dim lastPosition As Byte = Profile.ControlPoints
         Dim num As Byte = 0
         For Each p As Profile.FanControlPoint In Profiles(profileType).Data
             If Not p.Temperature = Nothing Then num += 1
@@ -382,8 +382,8 @@ Public Class ProfileMgmt
             data(i).FanSpeed = data(i + 1).FanSpeed
         Next
 
-        data(pos1).Temperature = Nothing
-        data(pos1).FanSpeed = Nothing
+        data(lastPosition).Temperature = Nothing
+        data(lastPosition).FanSpeed = Nothing
 
     End Sub
 

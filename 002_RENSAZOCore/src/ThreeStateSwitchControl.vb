@@ -198,7 +198,7 @@ Public Class ThreeStateSwitchControl
 
 
     Public Overrides Sub OnApplyTemplate()
-        Dim txtSolid As Shapes.Rectangle
+        Dim handle As Shapes.Rectangle
         Dim txtCustom, txtExtreme, txtSilent As TextBlock
 
 
@@ -219,9 +219,9 @@ Public Class ThreeStateSwitchControl
             AddHandler txtCustom.MouseLeftButtonDown, AddressOf txtCustom_MouseLeftButtonDown
         End If
 
-        txtSolid = CType(GetTemplateChild("handle"), Shapes.Rectangle)
-        If Not (txtSolid Is Nothing) Then
-            txtSolid.RenderTransform = _handleRotationTransform
+        handle = CType(GetTemplateChild("handle"), Shapes.Rectangle)
+        If Not (handle Is Nothing) Then
+            handle.RenderTransform = _handleRotationTransform
         End If
 
     End Sub
