@@ -146,7 +146,7 @@ Public Class ThreeStateSwitchControl
     ''' <remarks></remarks>
     Public Property KnobPosition() As ProfileMgmt.ProfileType
         Get
-            Return CStr(GetValue(KnobPositionProperty))
+            Return CType(GetValue(KnobPositionProperty), ProfileMgmt.ProfileType)
         End Get
         Set(ByVal value As ProfileMgmt.ProfileType)
             SetValue(KnobPositionProperty, value)
