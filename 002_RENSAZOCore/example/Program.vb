@@ -31,7 +31,7 @@ Module Program
 
             ' The current profile of the profile manager goes out as a PROFILE frame.
             Dim profiles As New NewProfileMgmt
-            Dim profile As New Connection.TxDataStruct(CByte(0))
+            Dim profile As New Connection.TxDataStruct(0)
             Dim pointNumber As Byte = 0
             profile.Cmd = Connection.TXCMD.PROFILE
             Console.Write("Profile " & profiles.CurrentProfile & ":")
@@ -39,12 +39,12 @@ Module Program
                 profile.SetPointsTemperature(pointNumber) = point.Temperature
                 profile.SetPointsFanSpeed(pointNumber) = point.FanSpeed
                 Console.Write(" " & point.Temperature & "C=" & point.FanSpeed & "%")
-                pointNumber += CByte(1)
+                pointNumber += 1
             Next
             Console.WriteLine()
             Conn.WriteUSB(device, profile)
 
-            Dim runtime As New Connection.TxDataStruct(CByte(0))
+            Dim runtime As New Connection.TxDataStruct(0)
             runtime.Cmd = Connection.TXCMD.RUNTIME
             Conn.WriteUSB(device, runtime)
             Conn.RXDataWait(device)
@@ -55,7 +55,7 @@ Module Program
             fanAverage.AddValue(RxData.FanRPM)
 
             ' Fan test: OVERRIDE sets the fan speed directly.
-            Dim fanTest As New Connection.TxDataStruct(CByte(0))
+            Dim fanTest As New Connection.TxDataStruct(0)
             fanTest.Cmd = Connection.TXCMD.OVERRIDE
             fanTest.FanSpeed = 60
             Conn.WriteUSB(device, fanTest)
