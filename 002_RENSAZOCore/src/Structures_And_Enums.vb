@@ -12,7 +12,7 @@ End Enum 'DATA_TYPE
 Public Enum MessageType As Byte
     ErrorMessage
     WarningMessage
-    ConfrimedMessage
+    ConfirmedMessage
     Message
 End Enum
 ''' <summary>
