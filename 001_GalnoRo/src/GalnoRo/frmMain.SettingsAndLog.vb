@@ -443,7 +443,7 @@ Partial Public Class frmMain
             ' fan 1 alarm. Other values change nothing. The values match the stand-alone factory
             ' defaults.
             Select Case index
-                Case 0 'Temperature
+                Case SetModes.Temperature
                     'Store configuration options
                     With myRENSAZO.Temperature(1)
                         .Alarm.Delay = 5
@@ -467,7 +467,7 @@ Partial Public Class frmMain
                         End If
                     End With
 
-                Case 1
+                Case SetModes.Fan
                     'Store configuration options
                     With myRENSAZO.Fan(1)
                         .Alarm.Delay = 50
