@@ -26,8 +26,6 @@ Namespace Dundas.Gauges.WinControl
         Minutes
         Hours
         Days
-        ' The program spells the seconds unit both ways.
-        Second = Seconds
     End Enum
 
     Public Enum GradientType

@@ -496,7 +496,7 @@ Partial Public Class frmMain
             ' The average covers a rolling window of AVERAGE_TIME seconds, so the pointer and
             ' current readout lag the raw pump speed by up to that window.
             averagePump.Period = define.AVERAGE_TIME
-            averagePump.PeriodType = DurationType.Second
+            averagePump.PeriodType = DurationType.Seconds
 
             With Me.FanGauge2
 
